@@ -101,7 +101,7 @@ Partial Public Class Form1
         ' is why there is no single output file to show further down.
         If chkTBIN.Checked = True Then cmdString = cmdString & " -tbin " & cmbTBINint.SelectedItem & " "
         If chkTBIN.Checked = False Then
-            ' lblDirectory already ends in a backslash (see getFile1), so plain concatenation
+            ' lblDirectory already ends in a path separator (see getFile1), so plain concatenation
             ' gives the full path.
             cmdString = cmdString & " +out """ & lblDirectory.Text & txtOutput.Text & """ "
         Else
@@ -123,7 +123,7 @@ Partial Public Class Form1
             Shell(cmdString, vbHide, True, 6000)
 
             If ShowTEQCLineCommandToolStripMenuItem.Checked = True Then
-
+                MsgBox(cmdString)
             End If
 
             ' lblOfilename is kept equal to folder plus output name by txtOutput_TextChanged.
@@ -214,10 +214,10 @@ Partial Public Class Form1
             End If
             btnExecute.Enabled = True
             lblFileName.Text = OpenFileDialog1.FileName 'full filename with directory
-            txtInput.Text = OpenFileDialog1.FileName.Substring(OpenFileDialog1.FileName.LastIndexOf("\") + 1) 'filename w/o dir
+            txtInput.Text = OpenFileDialog1.FileName.Substring(OpenFileDialog1.FileName.LastIndexOfAny({"\"c, IO.Path.DirectorySeparatorChar}) + 1) 'filename w/o dir
             ' The folder must be set before txtOutput changes, because its TextChanged handler
             ' joins the two.
-            lblDirectory.Text = OpenFileDialog1.FileName.Substring(0, OpenFileDialog1.FileName.LastIndexOf("\") + 1) 'directory only
+            lblDirectory.Text = OpenFileDialog1.FileName.Substring(0, OpenFileDialog1.FileName.LastIndexOfAny({"\"c, IO.Path.DirectorySeparatorChar}) + 1) 'directory only
             ' The output keeps the original extension: "site1230.15o" becomes
             ' "site1230.15o.teqc". A name with no dot throws here.
             txtOutput.Text = txtInput.Text.Substring(0, txtInput.Text.LastIndexOf(".")) & IO.Path.GetExtension(lblFileName.Text) & ".teqc"
@@ -247,6 +247,11 @@ Partial Public Class Form1
                 If cmbReceiver.SelectedIndex > 0 Then
                     convertDat(strFile, 1)
                     strFile = lblDirectory.Text & txtOutput.Text
+                    ' A file teqc could not convert leaves no output: show teqc's message instead.
+                    If Not IO.File.Exists(strFile) Then
+                        MsgBox(IO.File.ReadAllText(Application.StartupPath & "\teqc.err"))
+                        Exit Sub
+                    End If
                 End If
 
                 rtbInput.LoadFile(strFile, RichTextBoxStreamType.PlainText)
@@ -382,11 +387,11 @@ Partial Public Class Form1
 
             TabControl1.TabPages.Insert(1, TabPage3)
 
-            txtInput2.Text = OpenFileDialog1.FileName.Substring(OpenFileDialog1.FileName.LastIndexOf("\") + 1) 'filename w/o dir
+            txtInput2.Text = OpenFileDialog1.FileName.Substring(OpenFileDialog1.FileName.LastIndexOfAny({"\"c, IO.Path.DirectorySeparatorChar}) + 1) 'filename w/o dir
 
             ' This replaces the first file's folder. The output and TEQC.bat then go to the
             ' second file's folder.
-            lblDirectory.Text = OpenFileDialog1.FileName.Substring(0, OpenFileDialog1.FileName.LastIndexOf("\") + 1) 'directory only
+            lblDirectory.Text = OpenFileDialog1.FileName.Substring(0, OpenFileDialog1.FileName.LastIndexOfAny({"\"c, IO.Path.DirectorySeparatorChar}) + 1) 'directory only
 
             ' Unlike getFile1, this drops the original extension: "site1230.15o" becomes
             ' "site1230.teqc".
@@ -410,6 +415,10 @@ Partial Public Class Form1
                 ' The dialog name is pointed at the converted file so the viewer loads it. The
                 ' size check below still measures strFile.
                 OpenFileDialog1.FileName = lblDirectory.Text & txtOutput.Text
+                If Not IO.File.Exists(OpenFileDialog1.FileName) Then
+                    MsgBox(IO.File.ReadAllText(Application.StartupPath & "\teqc.err"))
+                    Exit Sub
+                End If
             End If
 
             objFile = New IO.FileInfo(strFile)
@@ -547,6 +556,7 @@ Partial Public Class Form1
         Dim convertType As String = ""
         cmd = Application.StartupPath & "\teqc.exe "
         cmd = cmd & " +O.c ""File converted to RINEX with WinTEQC"""
+        cmd &= " +err """ & Application.StartupPath & "\teqc.err"""
         If inputNum = 1 Then
             If cmbReceiver.SelectedIndex = 1 Then convertType = " -ash d"
             If cmbReceiver.SelectedIndex = 2 Then convertType = " -lei mdb"

@@ -167,8 +167,8 @@ Partial Public Class Form1
             ' from the old observation name.
             Call correctNav()
             lblFileName.Text = oName
-            ' Shows only the part after the last backslash.
-            txtInput.Text = lblFileName.Text.Substring(lblFileName.Text.LastIndexOf("\") + 1)
+            ' Shows only the part after the last backslash or path separator.
+            txtInput.Text = lblFileName.Text.Substring(lblFileName.Text.LastIndexOfAny({"\"c, IO.Path.DirectorySeparatorChar}) + 1)
         End If
     End Sub
 

@@ -57,9 +57,9 @@ Partial Public Class Form1
         File_Path = OpenFileDialog1.FileName
         reader = File.OpenText(File_Path)
         line = reader.ReadLine
-        ' LastIndexOf returns -1 when there is no backslash, so +1 gives 0 and the whole path is
+        ' LastIndexOfAny returns -1 when there is no backslash or path separator, so +1 gives 0 and the whole path is
         ' shown.
-        lblFileName.Text = File_Path.Substring(File_Path.LastIndexOf("\") + 1)
+        lblFileName.Text = File_Path.Substring(File_Path.LastIndexOfAny({"\"c, IO.Path.DirectorySeparatorChar}) + 1)
         While Not line Is Nothing
             ' Mid is 1-based and returns a shorter or empty string on short lines, so every tag is
             ' matched from the second column and short lines simply fail the test.

@@ -25,6 +25,7 @@ Public Module Ui
     ''' <summary>A new Form1 shown, as the program shows it, in the folder of its data files.</summary>
     Public Function NewForm() As Form1
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+        My.MySettings.Default.Reset()
         Reset()
         Reply(Nothing, "OK") ' a start with no data file would show a message box
         Dim f As New Form1()
@@ -51,7 +52,9 @@ Public Module Ui
     Private Sub Enter(ByVal f As Form, ByVal text As String)
         Dim tree As TreeView = Find(Of TreeView)(f, Function(x) True)
         If tree IsNot Nothing Then
-            tree.GetType().GetMethod("SetSelectedPath", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tree, {text})
+            ' The folder the user picks: the dialog's path, with no other node selected in the tree.
+            CType(f.GetType().GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), FolderBrowserDialog).SelectedPath = text
+            tree.SelectedNode = Nothing
             Return
         End If
         Dim box As Control = Find(Of ComboBox)(f, Function(x) x.DropDownStyle = ComboBoxStyle.DropDown)
@@ -67,6 +70,11 @@ Public Module Ui
         Next
         Return Nothing
     End Function
+
+    ''' <summary>Raises a control's protected event, as the user's action would: "OnDoubleClick", ...</summary>
+    Public Sub Raise(ByVal c As Control, ByVal onEvent As String)
+        c.GetType().GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {GetType(EventArgs)}, Nothing).Invoke(c, {EventArgs.Empty})
+    End Sub
 
     ''' <summary>A new empty folder for one test's files.</summary>
     Public Function NewDir() As String
