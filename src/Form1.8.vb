@@ -212,16 +212,16 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
+    Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click, btnViewStatsPos.Click, btnViewStatsVec.Click
 
-        ' The button text always names the view the next click will show.
+        ' The clicked button's text always names the view the next click will show.
         If ListView1.Visible = True Then
             ListView2.Visible = True
-            btnBrowse.Text = "View Stats Only"
+            CType(sender, Button).Text = "View Stats Only"
             ListView1.Visible = False
         Else
             ListView1.Visible = True
-            btnBrowse.Text = "View All Points"
+            CType(sender, Button).Text = "View All Points"
             ListView2.Visible = False
         End If
 

@@ -8,7 +8,7 @@ Imports System.Reflection
 Public Module Ui
     Public ReadOnly Seen As New List(Of String)
     Private ReadOnly answers As New Queue(Of String())
-    Private ReadOnly handled As New HashSet(Of Form)
+    Private ReadOnly answered As New HashSet(Of Form)
     Private WithEvents poll As Timer
 
     ''' <summary>Queues the answer to the next dialog: the text to enter, then the button.</summary>
@@ -37,8 +37,9 @@ Public Module Ui
 
     Private Sub poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles poll.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Modal OrElse handled.Contains(f) Then Continue For
-            handled.Add(f)
+            If Not f.Modal OrElse answered.Contains(f) Then Continue For
+            answered.Add(f)
+            AddHandler f.VisibleChanged, AddressOf Hidden ' a dialog object shows the same form again
             Dim msg As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
             If msg IsNot Nothing Then Seen.Add(CStr(msg.GetValue(f)))
             Dim a As String() = If(answers.Count > 0, answers.Dequeue(), {Nothing, "Cancel"})
@@ -47,6 +48,10 @@ Public Module Ui
             If b Is Nothing Then b = Find(Of Button)(f, Function(x) x.Text = "OK" OrElse x.Text = "Cancel")
             b.PerformClick()
         Next
+    End Sub
+
+    Private Sub Hidden(ByVal sender As Object, ByVal e As EventArgs)
+        If Not CType(sender, Form).Visible Then answered.Remove(CType(sender, Form))
     End Sub
 
     Private Sub Enter(ByVal f As Form, ByVal text As String)
