@@ -15,7 +15,8 @@ Public Module Rinex
             H("JDOE                NGS", "OBSERVER / AGENCY"),
             H("9876                TRM57971.00     NONE", "ANT # / TYPE"),
             H("     6    C1    L1    L2    P2    S1    S2", "# / TYPES OF OBSERV"),
-            H("    15.000", "INTERVAL")}
+            H("    15.000", "INTERVAL"),
+            H(String.Format("  {0:yyyy}{1,6}{2,6}{3,6}{4,6}{5,13:0.0000000}     GPS", start, start.Month, start.Day, start.Hour, start.Minute, CDbl(start.Second)), "TIME OF FIRST OBS")}
         If secondMarker Then L.Add(H("OTHER", "MARKER NAME"))
         L.Add(H("", "END OF HEADER"))
         For k As Integer = 0 To count - 1

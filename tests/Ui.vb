@@ -83,7 +83,7 @@ Public Module Ui
 
     ''' <summary>A new empty folder for one test's files.</summary>
     Public Function NewDir() As String
-        Dim d As String = Path.Combine(Path.GetTempPath(), "winteqc-" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Dim d As String = Path.Combine(Path.GetTempPath(), "winteqc-tests", Guid.NewGuid().ToString("N").Substring(0, 8))
         Directory.CreateDirectory(d)
         Return d
     End Function
