@@ -212,6 +212,10 @@ Public Class MainTabTests
                 w.btnInput.PerformClick()
                 Assert.Contains("is not a RINEX 2 observation file", Seen.Single())
             Next
+            Reset() : Reply(Path.Combine(dir, "raw1.dat"))
+            w.cmbReceiver2.SelectedIndex = 2
+            w.btnInput2.PerformClick()
+            Assert.Contains("is not a RINEX 2 observation file", Seen.Single())
         End Using
     End Sub
 
