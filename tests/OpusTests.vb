@@ -171,6 +171,10 @@ Public Class OpusTests
             click.Invoke(w.ListView1, {New ColumnClickEventArgs(0)})
             Assert.Equal({"AAAA", "BBBB"}, w.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
             w.TabControl1.SelectedTab = w.tabUtilities
+            w.txtDirectory.Text = Data("pos")
+            w.Button2.PerformClick()
+            click.Invoke(w.ListView2, {New ColumnClickEventArgs(1)})
+            Assert.Equal({"AAAA", "AAAA", "Avg", "Avg", "BBBB", "BBBB", "P2P", "P2P"}, w.ListView2.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
             w.btnOClear.PerformClick()
             Assert.Equal(0, w.ListView1.Items.Count)
             Assert.Equal("0 Files Read", w.Label10.Text)
