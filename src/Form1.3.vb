@@ -400,7 +400,7 @@ Partial Public Class Form1
 
             strFile = OpenFileDialog1.FileName
 
-            If cmbReceiver.SelectedIndex = 4 Then
+            If cmbReceiver2.SelectedIndex = 4 Then
                 txtOutput.Text = txtInput2.Text.Substring(0, txtInput2.Text.LastIndexOf(".") + 1) & "tgd"
                 runpkr00(OpenFileDialog1.FileName, 2)
                 strFile = lblDirectory.Text & txtOutput.Text
@@ -408,8 +408,7 @@ Partial Public Class Form1
 
             End If
 
-            ' Conversion follows the second receiver list, while the runpkr00 step above
-            ' follows the first.
+            ' Conversion follows the second receiver list, as the runpkr00 step above does.
             If cmbReceiver2.SelectedIndex > 0 Then
                 convertDat(strFile, 2)
                 ' The dialog name is pointed at the converted file so the viewer loads it. The

@@ -144,13 +144,13 @@ Partial Public Class Form1
             For Count As Integer = 0 To rtbInput.Lines.Count - 1
                 newLine = iline.ReadLine()
                 ' This match is case-sensitive. The four characters from column 3 are read as a
-                ' year: for "2011", pmonth becomes "11" and "2011" is replaced with "2006" on that
+                ' year: for "2011", pmonth becomes "11" and "2011" is replaced with "2005" on that
                 ' line.
                 If (InStr(rtbInput.Lines(Count), "TIME OF ", vbBinaryCompare) > 0) Then
                     month = Mid(rtbInput.Lines(Count), 3, 4)
                     newMonth = month - 6
                     pmonth = Mid(CStr(month), 3, 2)
-                    newLine = newLine.Replace(CStr(month), CStr(month - 5))
+                    newLine = newLine.Replace(CStr(month), CStr(newMonth))
                 End If
                 ' An epoch line is one with column 4 blank and columns 2-3 equal to pmonth. Those
                 ' two characters become obsWeek, so " 11  3" becomes " 05  3".
@@ -225,17 +225,15 @@ Partial Public Class Form1
                     SVclkbias = newTime
                     ' Drops the first character of the formatted number before it is written back.
                     SVclkbias = Mid(SVclkbias, 2, SVclkbias.Length - 1)
-                    ' Keeps columns 1-43 and everything from column 49, and puts the new text in
-                    ' place of columns 44-48.
-                    newLine2 = Mid(newLine2, 1, 43) & SVclkbias & Mid(newLine2, 49, newLine2.Length - 48)
+                    ' Keeps columns 1-43 and everything from column 48, and puts the new text in
+                    ' place of columns 44-47.
+                    newLine2 = Mid(newLine2, 1, 43) & SVclkbias & Mid(newLine2, 48, newLine2.Length - 47)
                     whatLine = 999
                 End If
                 oline.WriteLine(newLine2)
                 whatLine += 1
             Next
-            ' Selects by position, so which page this shows depends on which pages are currently
-            ' removed from TabControl1.
-            TabControl1.SelectTab(2)
+            TabControl1.SelectTab(TabPage2)
             oline.Close()
             rtbOutput.LoadFile(nName, RichTextBoxStreamType.PlainText)
         End If
@@ -254,6 +252,7 @@ Partial Public Class Form1
         Me.ShowTEQCLineCommandToolStripMenuItem.Checked = My.Settings.showcommandline
         Me.EchoTEQCMessagesToolStripMenuItem.Checked = My.Settings.echoTEQC
         Me.CreatebatFileToolStripMenuItem.Checked = My.Settings.createBat
+        Me.RunAsbatToolStripMenuItem.Checked = My.Settings.runBat
 
         'some variables
         Dim zz As String = System.IO.File.GetLastWriteTime(Application.StartupPath & "\WinTEQC.exe").ToShortDateString

@@ -492,7 +492,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub txtStop_DoubleClick(sender As Object, e As EventArgs) Handles txtStop.DoubleClick
-        btnEtime.Visible = True
         If txtInput.Text = "" Then Exit Sub
         tbStop.Minimum = 0
         tbStop.Maximum = lblOccupationTime.Text

@@ -220,7 +220,7 @@ Partial Public Class Form1
         foundPos = FindMyText(item)
 
 
-        aa = Trim(Mid(rtbInput.Text, foundPos - gOffset, 8))
+        aa = Trim(Mid(rtbInput.Text, foundPos - gOffset, gLength))
 
         Return aa
     End Function

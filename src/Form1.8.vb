@@ -162,8 +162,8 @@ Partial Public Class Form1
             cnt = cnt + 1
         Loop
 
-        ' Prompts as soon as one marker is found.
-        If cnt > 0 Then
+        ' Prompts only when at least two markers are present.
+        If cnt > 1 Then
             If MsgBox("More than one station marker found...  Do you want to remove the existing Marker records?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 Call RemoveLines2(1)
 

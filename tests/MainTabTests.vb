@@ -3,22 +3,22 @@ Public Class MainTabTests
     Private ReadOnly dir As String = NewDir()
     Private ReadOnly start As New Date(2015, 3, 12, 8, 30, 0)
 
-    Private Function Opened(Optional ByVal name As String = "site0710.15o", Optional ByVal count As Integer = 9) As Form1
+    Private Function Opened(Optional ByVal name As String = "site0710.15o", Optional ByVal count As Integer = 9, Optional ByVal marker As String = "SITE") As Form1
         Dim w As Form1 = NewForm()
-        Reply(Rinex.Write(dir, name, start, count))
+        Reply(Rinex.Write(dir, name, start, count, marker))
         w.btnInput.PerformClick()
         Return w
     End Function
 
     <Fact>
     Public Sub OpenInputFile1FillsTheFieldsFromTheFile()
-        Using w As Form1 = Opened()
+        Using w As Form1 = Opened(marker:="PT 1001 NORTH")
             Assert.Equal("site0710.15o", w.txtInput.Text)
             Assert.Equal(dir & "/", w.lblDirectory.Text)
             Assert.Equal("site0710.15o.teqc", w.txtOutput.Text)
             Assert.Same(w.TabPage1, w.TabControl1.SelectedTab)
             Assert.Contains("END OF HEADER", w.rtbInput.Text)
-            Assert.Equal({"SITE", "1234", "JDOE", "NGS"}, {w.txtPoint.Text, w.txtNumber.Text, w.txtObserver.Text, w.txtAgency.Text})
+            Assert.Equal({"PT 1001 NORTH", "40451M123", "JDOE", "NGS"}, {w.txtPoint.Text, w.txtNumber.Text, w.txtObserver.Text, w.txtAgency.Text})
             Assert.Equal("20150312083000", w.txtStart.Text)
             Assert.Equal("20150312083200", w.txtStop.Text)
             Assert.Equal("Session Length: 00:02:00", w.lblSessionLength.Text)
@@ -45,8 +45,9 @@ Public Class MainTabTests
     <Fact>
     Public Sub OpenInputFile2ShowsItAndTakesItsStopTime()
         Using w As Form1 = Opened()
-            Reply(Rinex.Write(dir, "site0711.15o", start.AddHours(1), 5)) : Reply(Nothing, "No")
+            Reply(Rinex.Write(dir, "site0711.15o", start.AddHours(1), 5))
             w.btnInput2.PerformClick()
+            Assert.Empty(Seen)
             Assert.Equal("site0711.15o", w.txtInput2.Text)
             Assert.Same(w.TabPage3, w.TabControl1.SelectedTab)
             Assert.Contains("END OF HEADER", w.rtbInput2.Text)
@@ -143,7 +144,7 @@ Public Class MainTabTests
             Assert.Contains(w.tabSNR1, w.TabControl1.TabPages.Cast(Of TabPage))
             Assert.Contains("2015-03-12 08:30:00  G05  45.000  G07  46.000", w.rtbSNR1.Text)
             Assert.Contains("G23  41.000", w.rtbSNR2.Text)
-            Reply(Rinex.Write(dir, "site0711.15o", start.AddHours(1), 5)) : Reply(Nothing, "No")
+            Reply(Rinex.Write(dir, "site0711.15o", start.AddHours(1), 5))
             w.btnInput2.PerformClick()
             w.btnQC2.PerformClick()
             Assert.Contains("QC summary of " & Path.Combine(dir, "site0711.15o"), w.rtbOutput.Text)
@@ -153,7 +154,11 @@ Public Class MainTabTests
 
     <Fact>
     Public Sub TrackBarsSetTimesAndAnEmptySessionDisablesExecute()
-        Using w As Form1 = Opened()
+        Using w As Form1 = NewForm()
+            Raise(w.txtStop, "OnDoubleClick")
+            Assert.False(w.btnEtime.Visible)
+            Reply(Rinex.Write(dir, "site0710.15o", start, 9))
+            w.btnInput.PerformClick()
             Raise(w.txtStart, "OnDoubleClick")
             Dim tbStart As TrackBar = Find(Of TrackBar)(w, Function(t) t.Name = "tbStart")
             Assert.True(tbStart.Visible)
@@ -212,6 +217,11 @@ Public Class MainTabTests
                 w.btnInput.PerformClick()
                 Assert.Contains("is not a RINEX 2 observation file", Seen.Single())
             Next
+            w.cmbReceiver2.SelectedIndex = 4
+            Reply(Rinex.Write(dir, "site0711.t01", start, 2))
+            w.btnInput2.PerformClick()
+            Assert.True(File.Exists(Path.Combine(dir, "site0711.tgd")))
+            Assert.Contains("File converted to RINEX with WinTEQC", w.rtbInput2.Text)
             Reset() : Reply(Path.Combine(dir, "raw1.dat"))
             w.cmbReceiver2.SelectedIndex = 2
             w.btnInput2.PerformClick()
@@ -224,7 +234,7 @@ Public Class MainTabTests
         For Each clear As Action(Of Form1) In New Action(Of Form1)() {
                 Sub(f) f.btnClear.PerformClick(), Sub(f) f.ClearAllToolStripMenuItem.PerformClick(), Sub(f) f.ClearAllToolStripMenuItem1.PerformClick()}
             Using w As Form1 = Opened()
-                Reply(Rinex.Write(dir, "site0711.15o", start.AddHours(1), 2)) : Reply(Nothing, "No")
+                Reply(Rinex.Write(dir, "site0711.15o", start.AddHours(1), 2))
                 w.btnInput2.PerformClick()
                 clear(w)
                 Assert.Equal({"", "", "", "", ""}, {w.txtInput.Text, w.txtInput2.Text, w.txtOutput.Text, w.txtPoint.Text, w.rtbInput.Text})

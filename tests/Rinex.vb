@@ -11,7 +11,7 @@ Public Module Rinex
         Dim sats As String() = {"G05", "G07", "R12", "G23"}
         Dim L As New List(Of String) From {
             H("     2.11           OBSERVATION DATA    M (MIXED)", "RINEX VERSION / TYPE"),
-            H(marker, "MARKER NAME"), H("1234", "MARKER NUMBER"),
+            H(marker, "MARKER NAME"), H("40451M123", "MARKER NUMBER"),
             H("JDOE                NGS", "OBSERVER / AGENCY"),
             H("9876                TRM57971.00     NONE", "ANT # / TYPE"),
             H("     6    C1    L1    L2    P2    S1    S2", "# / TYPES OF OBSERV"),
