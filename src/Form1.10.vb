@@ -37,7 +37,7 @@ Partial Public Class Form1
             My.Settings.Save()
             Call clearTEQC() 'Resets the display and the control from previous data
 
-            btnBrowse.Text = "View Stats Only"
+            btnViewStatsVec.Text = "View Stats Only"
             Me.Width = 1300
             TabControl1.Width = 950
             ListView2.Width = 900
@@ -410,7 +410,7 @@ Partial Public Class Form1
             ListView1.Visible = False
             ListView2.Visible = True
 
-            ' Rows are read in ListView2's sorted order. A vector row sets the location, an
+            ' Rows are read in the order they were added. A vector row sets the location, an
             ' Average row loads the averages, and a P2P row writes one summary row from the
             ' most recent of both. Each P2P row therefore needs its own Average row and a
             ' vector row of the same location before it.

@@ -381,7 +381,7 @@ Partial Public Class Form1
 
         Next
 
-        ' Ordering comes from the ListViewItemComparer that a column click last assigned, if any.
+        ' ListView2 has no sort order and no comparer here, so the rows keep the order they were added in.
         ListView2.Sort()
 
         listview1_init(5)

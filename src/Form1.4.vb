@@ -294,17 +294,19 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Rebuilds the result tables for one layout. Types 1-4 also clear ListView2, while types 5 and
-    ''' 6 keep its items. ListView2 is always hidden here, so a caller using the type 3 or 4 columns
-    ''' must show it. Any type outside 1-6 leaves ListView1 with no columns.
+    ''' Rebuilds the result tables for one layout. Types 1-4 also clear ListView2 and its column-click
+    ''' sorter, while types 5 and 6 keep its items. ListView1 is shown and ListView2 hidden here, so a
+    ''' caller using the type 3 or 4 columns must show it. Any type outside 1-6 leaves ListView1 with no columns.
     ''' </summary>
     Private Sub listview1_init(ByVal lType As Integer)
         ListView1.Clear()
         If lType < 5 Then
             ListView2.Clear()
+            ListView2.ListViewItemSorter = Nothing
         End If
 
         ListView2.Visible = False
+        ListView1.Visible = True
         ListView1.View = View.Details
         ListView1.AllowColumnReorder = True
         ListView1.GridLines = True

@@ -526,7 +526,6 @@ Partial Class Form1
         Me.ListView2.MultiSelect = False
         Me.ListView2.Name = "ListView2"
         Me.ListView2.Size = New System.Drawing.Size(596, 284)
-        Me.ListView2.Sorting = System.Windows.Forms.SortOrder.Ascending
         Me.ListView2.TabIndex = 53
         Me.ListView2.UseCompatibleStateImageBehavior = False
         Me.ListView2.Visible = False

@@ -8,6 +8,21 @@ Public Class OpusTests
         Return String.Join("|", lv.Items(i).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
     End Function
 
+    ''' <summary>Ten sessions of the same two baselines (AB01-CD02, AB01-EF03), or of marks AB01 and CD02, one file a session.</summary>
+    Private Shared Function TenSessions(ByVal ext As String) As String
+        Dim d As String = NewDir(), inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
+        For k As Integer = 0 To 9
+            Dim s As String = "2015070" & k
+            File.WriteAllLines(Path.Combine(d, s & "." & ext), If(ext = "vec", {"VECTORS", "HEADER",
+                String.Format(inv, "{0,-9} AB01 CD02{1,16:0.0000}{2,21:0.0000}{3,21:0.0000}{4,20:0.0000}", s & "a", 1000 + 0.01 * k, 2000 + 0.02 * k, 3000 - 0.01 * k, 3741.6574 + 0.002 * k),
+                String.Format(inv, "{0,-9} AB01 EF03{1,16:0.0000}{2,21:0.0000}{3,21:0.0000}{4,20:0.0000}", s & "a", 500 + 0.003 * k, 600, 700, 1048.8088 + 0.004 * k)},
+                {"POSITIONS", "HEADER",
+                String.Format(inv, "AB01       {0}   40 26 {1:00.00000}  -105 10 05.10000   {2,10:0.0000}     {3,13:0.0000}    {4,13:0.0000}    {5,13:0.0000}", s, 46.3 + 0.01 * k, 1620.1 + 0.01 * k, -1288398.1, -4721696.1, 4078625.1),
+                String.Format(inv, "CD02       {0}   39 01 02.00000  -104 01 01.00000   {1,10:0.0000}     {2,13:0.0000}    {3,13:0.0000}    {4,13:0.0000}", s, 1500, -1200000, -4700000, 4000000 + 0.02 * k)}))
+        Next
+        Return d
+    End Function
+
     Private Shared Function OnTab() As Form1
         Dim w As Form1 = NewForm()
         w.TabControl1.SelectedTab = w.tabUtilities
@@ -109,9 +124,21 @@ Public Class OpusTests
             w.btnViewStatsVec.PerformClick()
             Assert.True(w.ListView2.Visible) : Assert.False(w.ListView1.Visible)
             Assert.Equal("View Stats Only", w.btnViewStatsVec.Text)
-            w.txtDirectory.Text = Data("vec")
+            w.btnViewStatsVec.PerformClick()
+            w.txtDirectory.Text = TenSessions("vec")
             w.GetVectorFilesToolStripMenuItem1.PerformClick()
-            Assert.Equal("4 Vectors Read", w.Label10.Text)
+            Assert.Equal("20 Vectors Read", w.Label10.Text)
+            Assert.Equal("View Stats Only", w.btnViewStatsVec.Text)
+            Assert.Equal(24, w.ListView2.Items.Count)
+            Assert.Equal({"AB01|EF03|500.0135|0.0270|600.0000|0.0000|700.0000|0.0000|1048.8268|0.0360",
+                          "AB01|CD02|1000.0450|0.0900|2000.0900|0.1800|2999.9550|0.0900|3741.6664|0.0180"}, {Row(w.ListView1, 0), Row(w.ListView1, 1)})
+            Assert.Equal({"Average", "P2P"}, {w.ListView2.Items(10).SubItems(1).Text, w.ListView2.Items(11).SubItems(1).Text})
+            Dim first As ListViewItem = w.ListView2.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(2).Text = "20150700a" AndAlso i.SubItems(4).Text = "CD02")
+            Assert.Equal({"0.045", "0.090", "-0.045", "0.009"}, {first.SubItems(6).Text, first.SubItems(8).Text, first.SubItems(10).Text, first.SubItems(12).Text})
+            Assert.Equal(20, w.ListView2.Items.Cast(Of ListViewItem).Count(Function(i) i.SubItems(12).Text <> "" AndAlso i.SubItems(12).Text <> " "))
+            w.txtDirectory.Text = Data("opus")
+            w.btnGetFiles.PerformClick()
+            Assert.True(w.ListView1.Visible)
         End Using
     End Sub
 
@@ -133,9 +160,15 @@ Public Class OpusTests
             w.btnViewStatsPos.PerformClick()
             Assert.True(w.ListView2.Visible)
             Assert.Equal("View Stats Only", w.btnViewStatsPos.Text)
-            w.txtDirectory.Text = Data("pos")
+            w.txtDirectory.Text = TenSessions("pos")
             w.GetPositionFilesToolStripMenuItem1.PerformClick()
-            Assert.Equal("4 Positions Read", w.Label10.Text)
+            Assert.Equal("20 Positions Read", w.Label10.Text)
+            Assert.Equal({"AB01|40 26 46.34500|0.09000|-105 10  5.10000|0.00000|1620.145|0.0900|-1288398.1000|0.0000|-4721696.1000|0.0000|4078625.1000|0.0000",
+                          "CD02|39  1  2.00000|0.00000|-104  1  1.00000|0.00000|1500|0.0000|-1200000.0000|0.0000|-4700000.0000|0.0000|4000000.0900|0.1800"},
+                         {Row(w.ListView1, 0), Row(w.ListView1, 1)})
+            Dim last As ListViewItem = w.ListView2.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(2).Text = "20150709" AndAlso i.Text = "AB01")
+            Assert.Equal({"-0.04500", "-0.0450"}, {last.SubItems(4).Text, last.SubItems(8).Text})
+            Assert.Equal({"Avg", "P2P"}, {w.ListView2.Items(10).SubItems(1).Text, w.ListView2.Items(11).SubItems(1).Text})
         End Using
     End Sub
 
@@ -175,6 +208,10 @@ Public Class OpusTests
             w.Button2.PerformClick()
             click.Invoke(w.ListView2, {New ColumnClickEventArgs(1)})
             Assert.Equal({"AAAA", "AAAA", "Avg", "Avg", "BBBB", "BBBB", "P2P", "P2P"}, w.ListView2.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+            w.txtDirectory.Text = Data("pos")
+            w.Button2.PerformClick()
+            Assert.Equal({"AAAA", "AAAA", "Avg", "P2P", "BBBB", "BBBB", "Avg", "P2P"}, w.ListView2.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+            Assert.Equal({"AAAA", "BBBB"}, w.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
             w.btnOClear.PerformClick()
             Assert.Equal(0, w.ListView1.Items.Count)
             Assert.Equal("0 Files Read", w.Label10.Text)
