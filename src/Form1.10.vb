@@ -151,9 +151,9 @@ Partial Public Class Form1
                         averageGL1FL2 = averageGL1FL2 / vecIndex
 
                         Dim lvwAverage1 As ListViewItem
-                        ' The Average and P2P rows take their item text from the current row,
-                        ' which here is the first vector of the next location.
-                        lvwAverage1 = ListView2.Items.Add(aVec.SubItems(0).Text)
+                        ' The Average and P2P rows take their item text from the closed group's
+                        ' last row, not from the current row, which belongs to the next location.
+                        lvwAverage1 = ListView2.Items.Add(ListView2.Items(ListView2.Items.Count - 1).Text)
                         lvwAverage1.BackColor = Color.Bisque
 
                         lvwAverage1.SubItems.Add("Average")
@@ -200,7 +200,7 @@ Partial Public Class Form1
 
                         'Find max and min values for lvwP2P1
                         Dim ListItem2 As ListViewItem
-                        ListItem2 = ListView2.Items.Add(aVec.SubItems(0).Text)
+                        ListItem2 = ListView2.Items.Add(ListView2.Items(ListView2.Items.Count - 1).Text)
 
 
                         ListItem2.BackColor = Color.Beige

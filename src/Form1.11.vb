@@ -101,7 +101,7 @@ Partial Public Class Form1
 
                 ' On the very first row there is no open group yet, so nothing is summarised.
                 If locSeconds <> "" Then
-                    locSVS = ListView2.Items.Add(locSVS_No_Rows.SubItems(0).Text)
+                    locSVS = ListView2.Items.Add(locSeconds)
                     locSVS.BackColor = Color.Bisque
                     locSVS.SubItems.Add("Avg")
                     locSVS.SubItems.Add(" ")
@@ -153,7 +153,7 @@ Partial Public Class Form1
                     locSVS.SubItems.Add(" ")
                     h = h + 1
                     'Peak 2 Peak
-                    locSVS = ListView2.Items.Add(locSVS_No_Rows.SubItems(0).Text)
+                    locSVS = ListView2.Items.Add(locSeconds)
                     locSVS.BackColor = Color.Beige
                     locSVS.SubItems.Add("P2P")
                     locSVS.SubItems.Add(" ")

@@ -11,8 +11,8 @@ Partial Public Class Form1
         'another version of teqc was created to run in the background so the batch file doesn't need
         Dim cmdString As String
 
-        ' Every running process named teqc is ended, not only ones started here. A run left
-        ' going past the 6-second wait below is stopped before a new one starts.
+        ' Every running process named teqc is ended, not only ones started here, before a new
+        ' one starts.
         Dim pArray() As Process = Process.GetProcessesByName("teqc")
 
         ' No matching process gives an empty array, so the loop simply does nothing.
@@ -66,19 +66,19 @@ Partial Public Class Form1
         If txtPoint.Text <> "" And uName = 1 Then cmdString &= " -O.mo """ & txtPoint.Text & """"
         If txtNumber.Text <> "" And uPoint = 1 Then cmdString &= " -O.mn " & txtNumber.Text
 
-        ' The default observer wins over the typed one. Unlike the typed value, it is not
-        ' wrapped in quotes.
+        ' The default observer wins over the typed one. Both are quoted, so a name with spaces
+        ' stays one argument.
         If chkUseObserver.Checked Then         ' operator
-            cmdString &= " -O.o " & txtDObserver.Text
+            cmdString &= " -O.o """ & txtDObserver.Text & """"
         ElseIf txtObserver.Text <> "" And uObserver = 1 Then
             cmdString &= " -O.o """ & txtObserver.Text & """"
         End If
         If txtEpoch.Text <> "" Then cmdString &= " -O.dec " & txtEpoch.Text 'obs interval
 
         If chkUseAgency.Checked Then      ' agency
-            cmdString &= " -O.ag " & txtDAgency.Text
+            cmdString &= " -O.ag """ & txtDAgency.Text & """"
         ElseIf txtAgency.Text <> "" And uAgency = 1 Then
-            cmdString &= " -O.ag " & txtAgency.Text
+            cmdString &= " -O.ag """ & txtAgency.Text & """"
         End If
         If txtObs.Text <> "" Then cmdString &= " -O.obs " & txtObs.Text & " " 'observables
         ' Placed here so the extra options come before -tbin, the output target and the file
@@ -118,9 +118,8 @@ Partial Public Class Form1
         If txtInput2.Text <> "" Then cmdString = cmdString & " """ & lblfilename2.Text & """"
 
         If RunAsbatToolStripMenuItem.Checked = False Then
-            ' Waits at most 6000 ms. If teqc is still running then, Shell returns and the
-            ' output read below may be incomplete.
-            Shell(cmdString, vbHide, True, 6000)
+            ' Waits until teqc ends, so the output read below is complete.
+            Shell(cmdString, vbHide, True)
 
             If ShowTEQCLineCommandToolStripMenuItem.Checked = True Then
                 MsgBox(cmdString)
@@ -149,9 +148,8 @@ Partial Public Class Form1
             s.Close()
         End If
         If RunAsbatToolStripMenuItem.Checked Then
-            ' The window is hidden, so nobody can answer the pause. The wait ends only at the
-            ' 6-second limit.
-            Shell(lblDirectory.Text & "\TEQC.bat", vbHide, True, 6000)
+            ' The window is shown, so the user can read teqc's messages and answer the pause.
+            Shell(lblDirectory.Text & "\TEQC.bat", vbNormalFocus, True, 6000)
             rtbInput.Text = txtInput.Text & " converted to " & txtOutput.Text
         End If
         ' teqc.err was deleted at the start, so anything shown here comes from this run.
@@ -254,7 +252,8 @@ Partial Public Class Form1
                     End If
                 End If
 
-                rtbInput.LoadFile(strFile, RichTextBoxStreamType.PlainText)
+                ' A file over the limit keeps the message above instead of its text.
+                If objFile.Length <= My.Settings.vSize Then rtbInput.LoadFile(strFile, RichTextBoxStreamType.PlainText)
                 TabControl1.SelectedTab = TabPage1
                 btnInput2.Visible = True
                 btnQC2.Visible = True
@@ -370,13 +369,13 @@ Partial Public Class Form1
             OpenFileDialog1.DefaultExt = "*.13o"
             OpenFileDialog1.Filter = "RINEX Files|*.??o|TEQC Files|*.teqc|All Files|*.*"
         End If
-        If cmbReceiver.Text = "Trimble" Then
+        If cmbReceiver.Text = "Trimble .dat" Then
             OpenFileDialog1.DefaultExt = "*.dat"
             OpenFileDialog1.Filter = ".dat, .tgd|*.dat; *.tgd|.dat, .11o, .12o, .13o files|*.dat;*.11o;*.12o;*.13o|RiNEX Files|*.11o|All Files|*.*"
         End If
         If cmbReceiver.Text = "Trimble R/T" Then
             OpenFileDialog1.DefaultExt = "*.t01"
-            OpenFileDialog1.Filter = ".R00, .T00, .t01, .t02|*.r00, *.t00l, *.t01, *.t02|All Files|*.*"
+            OpenFileDialog1.Filter = ".R00, .T00, .t01, .t02|*.r00;*.t00;*.t01;*.t02|All Files|*.*"
         End If
         If cmbReceiver.Text = "Leica" Then
             OpenFileDialog1.DefaultExt = "*.m00"
@@ -469,22 +468,21 @@ Partial Public Class Form1
         If txtElevMask.Text <> "" Then cmdString = cmdString & " -set_mask " & txtElevMask.Text  'sets the elev mask to X degrees
         cmdString = cmdString & " +out """ & lblDirectory.Text & txtOutput.Text & """ "
         cmdString = cmdString & """" & lblFileName.Text & """"
-        Shell(cmdString, vbMinimizedFocus, True, 6000)
+        Shell(cmdString, vbMinimizedFocus, True)
 
         If IO.File.Exists(lblOfilename.Text) Then
             rtbOutput.LoadFile(lblOfilename.Text, RichTextBoxStreamType.PlainText)
 
-            ' The base name is cut at the first dot in the whole path. For example,
-            ' "C:\data\site1230.15o.teqc" gives "C:\data\site1230.sn1". A dot in a folder name
-            ' cuts it earlier.
-            If IO.File.Exists(lblOfilename.Text.Substring(0, lblOfilename.Text.IndexOf(".")) & ".sn1") Then
+            ' The base name is cut at the first dot after the folder. For example,
+            ' "C:\data\site1230.15o.teqc" gives "C:\data\site1230.sn1".
+            If IO.File.Exists(lblOfilename.Text.Substring(0, lblOfilename.Text.IndexOf(".", lblDirectory.Text.Length)) & ".sn1") Then
                 ' The tabs are inserted at fixed positions 2 and 3.
                 TabControl1.TabPages.Insert(2, tabSNR1)
-                rtbSNR1.LoadFile(lblOfilename.Text.Substring(0, lblOfilename.Text.IndexOf(".")) & ".sn1", RichTextBoxStreamType.PlainText)
+                rtbSNR1.LoadFile(lblOfilename.Text.Substring(0, lblOfilename.Text.IndexOf(".", lblDirectory.Text.Length)) & ".sn1", RichTextBoxStreamType.PlainText)
             End If
-            If IO.File.Exists(lblOfilename.Text.Substring(0, lblOfilename.Text.IndexOf(".")) & ".sn2") Then
+            If IO.File.Exists(lblOfilename.Text.Substring(0, lblOfilename.Text.IndexOf(".", lblDirectory.Text.Length)) & ".sn2") Then
                 TabControl1.TabPages.Insert(3, tabSNR2)
-                rtbSNR2.LoadFile(lblOfilename.Text.Substring(0, lblOfilename.Text.IndexOf(".")) & ".sn2", RichTextBoxStreamType.PlainText)
+                rtbSNR2.LoadFile(lblOfilename.Text.Substring(0, lblOfilename.Text.IndexOf(".", lblDirectory.Text.Length)) & ".sn2", RichTextBoxStreamType.PlainText)
             End If
             TabControl1.SelectedTab = TabPage2
         Else
@@ -512,14 +510,14 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        ' There is no +err here and teqc.err is not deleted. The check below can therefore
-        ' show messages left by an earlier run.
+        ' +err rewrites teqc.err, so the check below shows only this run's messages.
         cmdString = Application.StartupPath & "\teqc.exe +qc "
+        cmdString &= "+err """ & Application.StartupPath & "\teqc.err"""
 
         If txtElevMask.Text <> "" Then cmdString = cmdString & " -set_mask " & txtElevMask.Text  'sets the elev mask to X degrees
         cmdString = cmdString & " +out """ & lblDirectory.Text & txtOutput.Text & """ "
         cmdString = cmdString & """" & lblfilename2.Text & """"
-        Shell(cmdString, vbMinimizedFocus, True, 6000)
+        Shell(cmdString, vbMinimizedFocus, True)
 
         If IO.File.Exists(lblOfilename.Text) Then
             rtbOutput.LoadFile(lblOfilename.Text, RichTextBoxStreamType.PlainText)
@@ -572,7 +570,7 @@ Partial Public Class Form1
 
         cmd = cmd & " +out """ & lblDirectory.Text & txtOutput.Text & """ "
         cmd = cmd & """" & filein & """"
-        Shell(cmd, vbMinimizedFocus, True, 6000)
+        Shell(cmd, vbMinimizedFocus, True)
 
     End Sub
 
@@ -585,7 +583,7 @@ Partial Public Class Form1
         Dim convertType As String = ""
         cmd = Application.StartupPath & "\runpkr00.exe "
         cmd = cmd & "-g -d """ & filein & """"
-        Shell(cmd, vbMinimizedFocus, True, 6000)
+        Shell(cmd, vbMinimizedFocus, True)
         filein = txtInput.Text.Substring(0, txtInput.Text.LastIndexOf(".") + 1) & "tgd"
     End Sub
 

@@ -222,12 +222,13 @@ Partial Public Class Form1
                     ' using implicit string-to-number conversion. With gpsEpoch 313 and a digit of
                     ' 3, 0.313 is taken off the value.
                     newTime = newTime - (gpsEpoch * 10 ^ -Mid(newLine2, 60, 1))
-                    SVclkbias = newTime
+                    ' Twelve decimals, as in the field, so "0.312000000000" gives the 13 columns read.
+                    SVclkbias = newTime.ToString("F12")
                     ' Drops the first character of the formatted number before it is written back.
                     SVclkbias = Mid(SVclkbias, 2, SVclkbias.Length - 1)
-                    ' Keeps columns 1-43 and everything from column 48, and puts the new text in
-                    ' place of columns 44-47.
-                    newLine2 = Mid(newLine2, 1, 43) & SVclkbias & Mid(newLine2, 48, newLine2.Length - 47)
+                    ' Keeps columns 1-43 and everything from column 57, and puts the new text in
+                    ' place of columns 44-56.
+                    newLine2 = Mid(newLine2, 1, 43) & SVclkbias & Mid(newLine2, 57, newLine2.Length - 56)
                     whatLine = 999
                 End If
                 oline.WriteLine(newLine2)

@@ -11,7 +11,6 @@ Partial Public Class Form1
 
 
         Dim vPhrase() As String
-        Dim vFile As String = ""
         Dim numRecords As Integer
         Dim objItems As Outlook.Items
         Dim objMailItem As Outlook.MailItem
@@ -21,35 +20,6 @@ Partial Public Class Form1
         Dim myNameSpace As Outlook.NameSpace
         Dim folderItem As Outlook.Folder
         '---------------------------------------------------------------------------
-        Dim xstartTime As String = ""
-        Dim xstopTime As String = ""
-        Dim xarpHeight As String = ""
-        Dim xlat As String = ""
-        Dim xlatFull As String = ""
-        Dim xlon As String = ""
-        Dim xlonFull As String = ""
-        Dim xellHgt As String = ""
-        Dim xortho As String = ""
-        Dim xarpHgtRmsFt As String = ""
-        Dim xobsUsed As String = ""
-        Dim xM As String = ""
-        Dim xave As String = ""
-        Dim xDOP As String = ""
-        Dim xpublishedPID As String = ""
-        Dim xpublishedLat As String = ""
-        Dim xpublishedLon As String = ""
-        Dim xpublishedEllHgt As String = ""
-        Dim xreceivedTime As String = ""
-        Dim xantDome As String = ""
-        Dim xsubject As String = ""
-        Dim xentryID As String = ""
-        Dim xEMAIL As String = ""
-        Dim xCC As String = ""
-        Dim xBCC As String = ""
-        Dim xCalibration As String = ""
-        Dim xnorthing As String = ""
-        Dim xeasting As String = ""
-        Dim x2007 As String = ""
         '-------------------------------------
         myOlApp = New Outlook.Application()
         myNameSpace = myOlApp.GetNamespace("mapi")
@@ -73,9 +43,41 @@ Partial Public Class Form1
         ' Outlook collections are 1-based. Walking from Count down to 1 adds rows in reverse
         ' collection order.
         For i = numRecords To 1 Step -1
-            objMailItem = objItems.Item(i)
+            ' Meeting requests, receipts and reports in the folder are not mail items and are passed over.
+            objMailItem = TryCast(objItems.Item(i), Outlook.MailItem)
 
-            If InStr(objMailItem.Subject, "OPUS solution") > 0 Then
+            If objMailItem IsNot Nothing AndAlso InStr(objMailItem.Subject, "OPUS solution") > 0 Then
+                ' Each mail starts from empty fields, so a field it lacks stays blank.
+                Dim vFile As String = ""
+                Dim xstartTime As String = ""
+                Dim xstopTime As String = ""
+                Dim xarpHeight As String = ""
+                Dim xlat As String = ""
+                Dim xlatFull As String = ""
+                Dim xlon As String = ""
+                Dim xlonFull As String = ""
+                Dim xellHgt As String = ""
+                Dim xortho As String = ""
+                Dim xarpHgtRmsFt As String = ""
+                Dim xobsUsed As String = ""
+                Dim xM As String = ""
+                Dim xave As String = ""
+                Dim xDOP As String = ""
+                Dim xpublishedPID As String = ""
+                Dim xpublishedLat As String = ""
+                Dim xpublishedLon As String = ""
+                Dim xpublishedEllHgt As String = ""
+                Dim xreceivedTime As String = ""
+                Dim xantDome As String = ""
+                Dim xsubject As String = ""
+                Dim xentryID As String = ""
+                Dim xEMAIL As String = ""
+                Dim xCC As String = ""
+                Dim xBCC As String = ""
+                Dim xCalibration As String = ""
+                Dim xnorthing As String = ""
+                Dim xeasting As String = ""
+                Dim x2007 As String = ""
 
                 Dim strbody As String = objMailItem.Body
                 ' vbCrLf is passed where Split expects characters, so only the carriage return
@@ -171,6 +173,8 @@ Partial Public Class Form1
                 lvItems.SubItems.Add(xpublishedPID)
                 lvItems.SubItems.Add(xpublishedLat)
                 lvItems.SubItems.Add(xpublishedLon)
+                ' No IGS height in a mail: the cell is left blank so the row has every column.
+                lvItems.SubItems.Add("")
 
                 xentryID = objMailItem.EntryID
                 xreceivedTime = objMailItem.ReceivedTime
@@ -248,33 +252,6 @@ Partial Public Class Form1
         '--------------------------------------------------
 
         clearTEQC()
-        Dim xFile As String = ""
-        Dim xantenna As String = ""
-        Dim xstartTime As String = ""
-        Dim xstopTime As String = ""
-        Dim xarpHeight As String = ""
-        Dim xlat As String = ""
-        Dim xlon As String = ""
-        Dim xellHgt As String = ""
-        Dim xortho As String = ""
-        Dim xmetrics As String = ""
-        Dim xobsUsed As String = ""
-        Dim xM As String = ""
-        Dim xave As String = ""
-        Dim xDOP As String = ""
-        Dim xDOPinterp As String = ""
-        Dim xOPUSnumber As String = ""
-        Dim xpositionStdLat As String = ""
-        Dim xpositionStdLon As String = ""
-        Dim xpositionStdEllHt As String = ""
-        Dim xARPheightStd As String = ""
-        Dim xnorthing As String = ""
-        Dim xeasting As String = ""
-        Dim xpublishedPID As String = ""
-        Dim xpublishedLat As String = ""
-        Dim xpublishedLon As String = ""
-        Dim xpublishedEllHgt As String = ""
-
         Dim di As New IO.DirectoryInfo(txtDirectory.Text)
         ' Every file in the directory, but not in subfolders, yields one row, whether or not it
         ' holds a report.
@@ -283,6 +260,33 @@ Partial Public Class Form1
         '-------------------------------------
 
         For Each dra In diar1
+            ' Each file starts from empty fields, so a field it lacks stays blank.
+            Dim xFile As String = ""
+            Dim xantenna As String = ""
+            Dim xstartTime As String = ""
+            Dim xstopTime As String = ""
+            Dim xarpHeight As String = ""
+            Dim xlat As String = ""
+            Dim xlon As String = ""
+            Dim xellHgt As String = ""
+            Dim xortho As String = ""
+            Dim xmetrics As String = ""
+            Dim xobsUsed As String = ""
+            Dim xM As String = ""
+            Dim xave As String = ""
+            Dim xDOP As String = ""
+            Dim xDOPinterp As String = ""
+            Dim xOPUSnumber As String = ""
+            Dim xpositionStdLat As String = ""
+            Dim xpositionStdLon As String = ""
+            Dim xpositionStdEllHt As String = ""
+            Dim xARPheightStd As String = ""
+            Dim xnorthing As String = ""
+            Dim xeasting As String = ""
+            Dim xpublishedPID As String = ""
+            Dim xpublishedLat As String = ""
+            Dim xpublishedLon As String = ""
+            Dim xpublishedEllHgt As String = ""
 
             Dim objStream As New IO.StreamReader(txtDirectory.Text & "/" & dra.Name)
             Dim strBuffer As String = ""
@@ -361,10 +365,10 @@ Partial Public Class Form1
                     If InStr(strBuffer, "ORTHO HGT: ") < 7 Then
                         xortho = Trim(Mid(strBuffer, InStr(strBuffer, "ORTHO HGT: ") + 12, 15))
                         xave = Trim(Mid(strBuffer, InStr(strBuffer, "ORTHO HGT: ") + 33, 5))
-                        ' Takes the text between "Computed using " and ")]". Both must be on the
-                        ' line, otherwise the length goes negative and Mid throws. Example: a
-                        ' marker at 40 starts the value at 55, and ")]" at 62 gives a length of 7.
-                        xM = Trim(Mid(strBuffer, InStr(strBuffer, "Computed using ") + 15, InStr(strBuffer, ")]") - (InStr(strBuffer, "Computed using ") + 15)))
+                        ' Takes the text between "Computed using " and ")]". Without ")]" after
+                        ' the marker the model is left blank. Example: a marker at 40 starts the
+                        ' value at 55, and ")]" at 62 gives a length of 7.
+                        If InStr(strBuffer, ")]") >= InStr(strBuffer, "Computed using ") + 15 Then xM = Trim(Mid(strBuffer, InStr(strBuffer, "Computed using ") + 15, InStr(strBuffer, ")]") - (InStr(strBuffer, "Computed using ") + 15)))
                     End If
                 End If
 

@@ -142,6 +142,7 @@ Partial Public Class Form1
         Dim responseStream As Stream = response.GetResponseStream()
         Dim reader As New StreamReader(responseStream)
         Dim ver As String = reader.ReadToEnd()
+        response.Close()
 
         ' Keeps the 10 characters starting at the 17th (1-based) of the downloaded text.
         ver = Mid(ver, 17, 10)
@@ -595,6 +596,7 @@ Partial Public Class Form1
 
                 a = c_ant_infoFile.ReadLine
             Loop
+            c_ant_infoFile.Close()
         Else
             MsgBox("Antenna File Not Found!")
             cbAntenna.Visible = False
@@ -667,15 +669,16 @@ Partial Public Class Form1
                 If (txtInput.Text <> "" And UCase(realEx) = UCase(txtInput.Text)) Or txtInput.Text = "" Then
                     strPath = file.Name.Substring(0, file.Name.LastIndexOf("."))
                     ' ctr is a running total, so the # column shows the cumulative count, not this
-                    ' file's result.
-                    ctr = ctr + convertDirDat(Me.txtDirectory.Text, strPath, realEx)
+                    ' file's result, which is kept in converted.
+                    Dim converted As Integer = convertDirDat(Me.txtDirectory.Text, strPath, realEx)
+                    ctr = ctr + converted
 
                     listviewitem = lvConvertDir.Items.Add(strPath + "." + realEx)
                     listviewitem.SubItems.Add(ctr)
                     listviewitem.SubItems.Add(txtDirectory.Text & "\" & strPath & "." & realEx)
 
                     ' The first successful conversion is loaded into the preview.
-                    If ctr = 1 Then
+                    If ctr = 1 And converted = 1 Then
                         rtbInput.LoadFile(txtDirectory.Text & "\" & strPath & ".TEQC", RichTextBoxStreamType.PlainText)
                         lblFileName.Text = txtDirectory.Text & "\" & strPath & ".teqc"
                     End If
@@ -741,7 +744,7 @@ Partial Public Class Form1
         '''''
 
         If txtPoint.Text <> "" And uName = 1 Then
-            c_args = c_args + " -O.mo " + txtPoint.Text
+            c_args = c_args + " -O.mo " + Chr(34) + txtPoint.Text + Chr(34)
         End If
 
 
@@ -751,10 +754,10 @@ Partial Public Class Form1
 
         ' The saved default observer overrides the per-file observer box.
         If chkUseObserver.Checked = True Then
-            c_args = c_args + " -O.o " + txtDObserver.Text
+            c_args = c_args + " -O.o " + Chr(34) + txtDObserver.Text + Chr(34)
         Else
             If txtObserver.Text <> "" And uObserver = 1 Then
-                c_args = c_args + " -O.o " + txtObserver.Text
+                c_args = c_args + " -O.o " + Chr(34) + txtObserver.Text + Chr(34)
             End If
         End If
 
@@ -764,10 +767,10 @@ Partial Public Class Form1
 
         ' The saved default agency overrides the per-file agency box.
         If chkUseAgency.Checked = True Then
-            c_args = c_args + " -O.ag " + txtDAgency.Text
+            c_args = c_args + " -O.ag " + Chr(34) + txtDAgency.Text + Chr(34)
         Else
             If txtAgency.Text <> "" And uAgency = 1 Then
-                c_args = c_args + " -O.ag " + txtAgency.Text
+                c_args = c_args + " -O.ag " + Chr(34) + txtAgency.Text + Chr(34)
             End If
         End If
 
@@ -794,8 +797,8 @@ Partial Public Class Form1
         ' spaces stay one argument.
         c_args = c_args + " +out " + Chr(34) + fileDir & "" & "\" & fileName & ".teqc" & Chr(34) + " "
         c_args = c_args + Chr(34) + fileDir & "" & "\" & fileName + "." + fileExt + Chr(34)
-        ' Waits up to 6000 ms for teqc before the output file is checked.
-        Shell(c_args, AppWinStyle.MinimizedFocus, True, 6000)
+        ' Waits until teqc ends before the output file is checked.
+        Shell(c_args, AppWinStyle.MinimizedFocus, True)
 
 
         Dim myFile As New System.IO.FileInfo(fileDir & "\" & fileName & ".teqc")
@@ -842,8 +845,13 @@ Partial Public Class Form1
 
             ' Swaps the input extension for .teqc to open the converted output.
             item = item.Substring(0, item.LastIndexOf(".")) + ".teqc"
-            rtbInput.LoadFile(item, RichTextBoxStreamType.PlainText)
-            lblFileName.Text = item
+            ' A file that failed to convert has no output to open.
+            If File.Exists(item) Then
+                rtbInput.LoadFile(item, RichTextBoxStreamType.PlainText)
+                lblFileName.Text = item
+            Else
+                MsgBox("Output file does not exist!")
+            End If
         End If
 
     End Sub

@@ -113,21 +113,21 @@ Partial Public Class Form1
     End Sub
 
     Private Sub btnCorrect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCorrect.Click
-        Dim bline As String() = rtbBfile.Lines
-        Dim gLine As String() = rtbGfile.Lines
-
 
         Dim semste As String = ""
         Dim semp4offset As String = ""
         Dim offsetbase As String = ""
         Dim offsetCode As String = ""
-        rtbBfile.Text.Replace("<pre>", "")
-        rtbBfile.Text.Replace("</pre>", "")
-        rtbBfile.Text.Replace("&gt;", "")
+        ' Markup left by a saved web page is removed before the lines are read.
+        rtbBfile.Text = rtbBfile.Text.Replace("<pre>", "")
+        rtbBfile.Text = rtbBfile.Text.Replace("</pre>", "")
+        rtbBfile.Text = rtbBfile.Text.Replace("&gt;", "")
 
-        rtbGfile.Text.Replace("<pre>", "")
-        rtbGfile.Text.Replace("</pre>", "")
-        rtbGfile.Text.Replace("&gt;", "")
+        rtbGfile.Text = rtbGfile.Text.Replace("<pre>", "")
+        rtbGfile.Text = rtbGfile.Text.Replace("</pre>", "")
+        rtbGfile.Text = rtbGfile.Text.Replace("&gt;", "")
+        Dim bline As String() = rtbBfile.Lines
+        Dim gLine As String() = rtbGfile.Lines
 
         ' The first three G-file lines are never read, and only lines starting with "F" are
         ' changed.
@@ -145,8 +145,9 @@ Partial Public Class Form1
                             If bline(y).Substring(7, 2) = "25" Then
                                 ' A "25" B record matches only when its base code (15-18) and
                                 ' station code (20-23) match the F line and character 34 of the
-                                ' record below it equals the offset code.
-                                If bline(y).Substring(15, 4) = offsetbase And bline(y).Substring(20, 4) = semste And bline(y + 1).Substring(34, 1) = offsetCode Then
+                                ' record below it equals the offset code. A last or short record
+                                ' below it matches nothing.
+                                If bline(y).Substring(15, 4) = offsetbase AndAlso bline(y).Substring(20, 4) = semste AndAlso y < UBound(bline) AndAlso Mid(bline(y + 1), 35, 1) = offsetCode Then
                                     ' Keeps the first 58 characters and appends 10 (B-file
                                     ' character at index 14, base code, character at index 19,
                                     ' station code), so the line ends at 68 characters and
@@ -163,7 +164,7 @@ Partial Public Class Form1
                     For z = 0 To rtbBfile.Lines.Length - 1
                         If bline(z).Length > 0 Then
                             If bline(z).Substring(7, 2) = "25" Then
-                                If bline(z).Substring(15, 4) = offsetbase And bline(z).Substring(20, 4) = semp4offset And bline(z + 1).Substring(34, 1) = offsetCode Then
+                                If bline(z).Substring(15, 4) = offsetbase AndAlso bline(z).Substring(20, 4) = semp4offset AndAlso z < UBound(bline) AndAlso Mid(bline(z + 1), 35, 1) = offsetCode Then
                                     gLine(x) = gLine(x).Substring(0, 68) + bline(z).Substring(14, 1) + offsetbase + bline(z).Substring(19, 1) + semp4offset
                                 End If
                             End If
@@ -222,6 +223,7 @@ Partial Public Class Form1
                 End If
                 contribline = file.ReadLine
             End While
+            file.Close()
         Else
             MsgBox("Agency File Not Found!")
             cbAgencies.Visible = False
@@ -534,6 +536,7 @@ Partial Public Class Form1
             If InStr(1, strline, "ORTHO HGT:") <> 0 Then rtbOutput.Text = rtbOutput.Text + Trim(Mid(strline, 20, 10)) + Chr(10)
             strline = objReader.ReadLine
         Loop
+        objReader.Close()
 
         outFilename = lblFileName.Text.Replace(Path.GetExtension(lblFileName.Text), ".csv")
 

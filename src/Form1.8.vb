@@ -122,6 +122,7 @@ Partial Public Class Form1
             End If
 
         End While
+        reader.Close()
 
     End Sub
 

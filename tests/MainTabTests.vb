@@ -23,6 +23,10 @@ Public Class MainTabTests
             Assert.Equal("20150312083200", w.txtStop.Text)
             Assert.Equal("Session Length: 00:02:00", w.lblSessionLength.Text)
             Assert.Empty(Seen)
+            My.MySettings.Default.vSize = 100
+            Reply(Path.Combine(dir, "site0710.15o"))
+            w.btnInput.PerformClick()
+            Assert.Equal(Path.Combine(dir, "site0710.15o") & " is very large and will not be shown on this tab.", w.rtbInput.Text)
         End Using
     End Sub
 
@@ -185,16 +189,23 @@ Public Class MainTabTests
         Rinex.Write(dir, "site0710.15o", start, 3)
         Rinex.Write(dir, "site0711.15o", start.AddHours(1), 2)
         File.WriteAllText(Path.Combine(dir, "notes.txt"), "not converted")
+        File.WriteAllText(Path.Combine(dir, "bad0712.15o"), "not RINEX")
         Using w As Form1 = NewForm()
+            w.txtDObserver.Text = "JANE DOE" : w.chkUseObserver.Checked = True
             Reply("15o") : Reply(dir) : Reply(Nothing, "OK")
             w.btnConvertDIR.PerformClick()
             Assert.Equal("2 files converted...", Seen.Single())
-            Assert.Equal({"site0710.15o", "site0711.15o"}, w.lvConvertDir.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t))
+            Assert.Equal({"bad0712.15o", "site0710.15o", "site0711.15o"}, w.lvConvertDir.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t))
             Assert.True(File.Exists(Path.Combine(dir, "site0711.teqc")))
             Assert.Equal("Converted File", w.TabControl1.TabPages(0).Text)
             Dim first As ListViewItem = w.lvConvertDir.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(1).Text = "1")
             Assert.Contains("File converted from 15o with TEQC Editor v1.0", w.rtbInput.Text)
-            Dim other As ListViewItem = w.lvConvertDir.Items.Cast(Of ListViewItem).First(Function(i) i IsNot first)
+            Assert.Contains("JANE DOE", w.rtbInput.Text)
+            Dim bad As ListViewItem = w.lvConvertDir.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "bad0712.15o")
+            bad.Selected = True
+            Assert.Equal("Output file does not exist!", Seen.Last())
+            bad.Selected = False
+            Dim other As ListViewItem = w.lvConvertDir.Items.Cast(Of ListViewItem).First(Function(i) i IsNot first AndAlso i IsNot bad)
             other.Selected = True
             Assert.Equal(dir & "\" & Path.GetFileNameWithoutExtension(other.Text) & ".teqc", w.lblFileName.Text)
         End Using

@@ -23,6 +23,14 @@ Public Class OpusTests
         Return d
     End Function
 
+    ''' <summary>A new folder with a copy of one report and a file that is no report.</summary>
+    Private Shared Function WithNotes(ByVal folder As String, ByVal report As String) As String
+        Dim d As String = NewDir()
+        File.Copy(Path.Combine(Data(folder), report), Path.Combine(d, report))
+        File.WriteAllText(Path.Combine(d, "plain.txt"), "no report here")
+        Return d
+    End Function
+
     Private Shared Function OnTab() As Form1
         Dim w As Form1 = NewForm()
         w.TabControl1.SelectedTab = w.tabUtilities
@@ -41,6 +49,10 @@ Public Class OpusTests
                          "  512345.67|  987654.32|1620.123(m)|0.015|1637.456(m)|0.020|GEOID12B|95%|4866|0.012|1.2345|0.011,0.012,0.013|" &
                          "AB1234|40 26 44.12345 N          |105 10 01.12345|1620.100", Row(w.ListView1, 1))
             Assert.StartsWith("base0710.15o| AOAD/M_T   |", Row(w.ListView1, 0))
+            w.txtDirectory.Text = WithNotes("opus", "site0710.txt")
+            w.btnGetFiles.PerformClick()
+            Assert.Equal({"", "site0710.15o"}, w.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+            Assert.Equal(String.Join("|", Enumerable.Repeat("", 25)), Row(w.ListView1, 0))
         End Using
     End Sub
 
@@ -69,10 +81,13 @@ Public Class OpusTests
             Assert.Equal(0, w.ListView1.Items.Count)
             Reply(Data("mail"))
             w.btnTest.PerformClick()
-            Assert.Equal("1 Files Read", w.Label10.Text)
+            Assert.Equal("2 Files Read", w.Label10.Text)
             Assert.Equal("site0710.15o| TRM57971.00|1.500|2015/03/12  08:30:00|2015/03/12  10:30:00|40 26 46.30200|0.004|105 10  5.12345|0.006|" &
-                         "512345.678|987654.321|1620.123(m)|0.015|1637.456(m)|0.020|GEOID12|2011|IGS8|0.012|||AB1234|40 26 44.12345 N          |105 10 01.12345",
-                         Row(w.ListView1, 0))
+                         "512345.678|987654.321|1620.123(m)|0.015|1637.456(m)|0.020|GEOID12|2011|IGS8|0.012|||AB1234|40 26 44.12345 N          |105 10 01.12345|",
+                         Row(w.ListView1, 1))
+            Assert.Equal("base0710.15o" & String.Join("|", Enumerable.Repeat("", 25)), Row(w.ListView1, 0))
+            w.btnCopy.PerformClick()
+            Assert.Equal(w.ListView1.Columns.Count, Clipboard.GetText().Split({vbCrLf}, StringSplitOptions.None)(2).Split(CChar(vbTab)).Length - 1)
         End Using
     End Sub
 
@@ -86,6 +101,10 @@ Public Class OpusTests
                          "-1288397.858|0.020|-4721698.305|0.021|4078625.563|0.022|40 0 23.10000|0.014|105 15 51.50000|0.015|1611.600|0.023|1628.500|0.030|" &
                          "GEOID12B|546000.123|932000.456|TRM57971.00     NONE|1.500|2015/03/12 08:30:00|2015/03/12 10:30:00|0.013|85%|96%|P041,TMGO,AB12|ALGO,NRC1|AB1234|1234.5",
                          Row(w.ListView1, 0))
+            w.txtDirectory.Text = WithNotes("net", "site0710.net")
+            w.Button1.PerformClick()
+            Assert.Equal({"", "site0710.15o"}, w.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+            Assert.Equal(String.Join("|", Enumerable.Repeat("", 42)), Row(w.ListView1, 0))
         End Using
     End Sub
 
@@ -100,9 +119,12 @@ Public Class OpusTests
             Assert.Equal("Ref Frame: NAD_83(2011)(EPOCH:2010.0000)", w.lblReferenceFrame.Text)
             Assert.Equal("adjust.txt", w.lblFileName.Text)
             Assert.Same(w.tabUtilities, w.TabControl1.SelectedTab)
-            Reply(Data("adjust.txt"))
+            Dim copy As String = Path.Combine(NewDir(), "adjust.txt")
+            File.Copy(Data("adjust.txt"), copy)
+            Reply(copy)
             w.btnOPadjustment.PerformClick()
             Assert.Equal(2, w.ListView1.Items.Count)
+            File.Open(copy, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Close()
         End Using
     End Sub
 
@@ -114,6 +136,7 @@ Public Class OpusTests
             Assert.Equal("4 Vectors Read", w.Label10.Text)
             Assert.True(w.ListView2.Visible)
             Assert.Equal(8, w.ListView2.Items.Count)
+            Assert.Equal({w.ListView2.Items(1).Text, w.ListView2.Items(1).Text}, {w.ListView2.Items(2).Text, w.ListView2.Items(3).Text})
             Assert.Equal("      3741.8900|Average| | | |1000.1000| |2000.2000| |3000.3000| |3741.7737| ", Row(w.ListView2, 6))
             Assert.Equal("      3741.6574|day071.vec|2015071a |AAAA|BBBB|       1000.0000|0.100|       2000.0000|0.200|       3000.0000|0.300|      3741.6574|0.116", Row(w.ListView2, 4))
             Assert.Equal({"AAAA|CCCC|500.0500|0.1000|600.1500|0.3000|700.2500|0.5000|1048.9544|0.2912",
@@ -149,6 +172,7 @@ Public Class OpusTests
             w.Button2.PerformClick()
             Assert.Equal("4 Positions Read", w.Label10.Text)
             Assert.Equal(8, w.ListView2.Items.Count)
+            Assert.Equal({"AAAA", "AAAA", "BBBB", "BBBB"}, {w.ListView2.Items(2).Text, w.ListView2.Items(3).Text, w.ListView2.Items(6).Text, w.ListView2.Items(7).Text})
             Assert.Equal("AAAA|AAAA|2015071a|40 26 46.30000|0.10000|-105 10 05.10000|-0.10000| 1620.1000|0.1000|-1288398.1000|-0.1000|-4721696.1000|-0.2000| 4078625.1000|0.3000", Row(w.ListView2, 1))
             Assert.Equal({"AAAA|40 26 46.40000|0.20000|-105 10  5.20000|0.20000|1620.2|0.2000|-1288398.2000|0.2000|-4721696.3000|0.4000|4078625.4000|0.6000",
                           "BBBB|39  1  2.10000|0.20000|-104  1  1.20000|0.40000|1500.1|0.2000|-1200000.1000|0.2000|-4700000.2000|0.4000|4000000.3000|0.6000"},

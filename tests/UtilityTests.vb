@@ -8,10 +8,12 @@ Public Class UtilityTests
     Public Sub TgoFixWritesYearShiftedObservationAndNavigationFiles()
         Dim nav As String() = {
             "     2.10           N: GPS NAV DATA                         RINEX VERSION / TYPE",
-            "                                                            END OF HEADER",
-            " 5 11  3 12  8  0  0.0-1.234567890123D-04-1.136868377216D-12 0.000000000000D+00"}
-        For k As Integer = 1 To 5
-            nav = nav.Concat({"   " & String.Concat(Enumerable.Repeat(If(k = 5, " 1.625000000000D+03", " 1.000000000000D+00"), 4))}).ToArray()
+            "                                                            END OF HEADER"}
+        For Each week As String In {" 1.625000000000D+03", " 1.623000000000D+03"}
+            nav = nav.Concat({" 5 11  3 12  8  0  0.0-1.234567890123D-04-1.136868377216D-12 0.000000000000D+00"}).ToArray()
+            For k As Integer = 1 To 5
+                nav = nav.Concat({"   " & String.Concat(Enumerable.Repeat(If(k = 5, week, " 1.000000000000D+00"), 4))}).ToArray()
+            Next
         Next
         File.WriteAllLines(Path.Combine(dir, "site.11n"), nav)
         Using w As Form1 = NewForm()
@@ -29,6 +31,7 @@ Public Class UtilityTests
             Dim nav05 As String() = File.ReadAllLines(Path.Combine(dir, "site.05n"))
             Assert.StartsWith(" 5 05  3 12  8  0  0.0", nav05(2))
             Assert.Equal("    1.625000000000D+03 1.625000000000D+03 1.312000000000D+03 1.625000000000D+03", nav05(7))
+            Assert.Equal("    1.623000000000D+03 1.623000000000D+03 1.310000000000D+03 1.623000000000D+03", nav05(13))
             Assert.Same(w.TabPage2, w.TabControl1.SelectedTab)
             Assert.Equal(nav(6), nav05(6))
             Assert.Equal(String.Join(vbLf, nav05).TrimEnd(), w.rtbOutput.Text.TrimEnd())
@@ -40,9 +43,10 @@ Public Class UtilityTests
     Public Sub ReconcileBGFilesRewritesTheFLinesFromTheBFile()
         Dim b As String = Path.Combine(dir, "job.b"), g As String = Path.Combine(dir, "job.g")
         File.WriteAllLines(b, {"000010*AA*JOB", "000020*25*    A1001B2002", "000030*27*".PadRight(34) & "X",
-                               "000040*25*    C1001D3003", "000050*27*".PadRight(34) & "X", "000060*25*    E1001F2002", "000070*27*".PadRight(34) & "Y"})
+                               "000040*25*    C1001D3003", "000050*27*".PadRight(34) & "X", "000060*25*    E1001F2002", "000070*27*".PadRight(34) & "Y",
+                               "000080*25*    Q1001R2002"})
         Dim fLine As String = "F".PadRight(59) & "1001X2002  3003" & "      "
-        File.WriteAllLines(g, {"G HEADER 1", "G HEADER 2", "G HEADER 3", fLine, "B NOT AN F LINE"})
+        File.WriteAllLines(g, {"<pre>G HEADER 1", "G HEADER 2", "G HEADER 3", fLine, "B NOT AN F LINE", "</pre>"})
         Using w As Form1 = NewForm()
             w.TestToolStripMenuItem.PerformClick()
             Assert.Same(w.TabPage4, w.TabControl1.SelectedTab)
@@ -57,6 +61,8 @@ Public Class UtilityTests
             w.btnCorrect.PerformClick()
             Assert.Equal(fLine.Substring(0, 58) & "A1001B2002C1001D3003", w.rtbGfile.Lines(3))
             Assert.Equal("B NOT AN F LINE", w.rtbGfile.Lines(4))
+            Assert.Equal("G HEADER 1", w.rtbGfile.Lines(0))
+            Assert.DoesNotContain("</pre>", w.rtbGfile.Text)
             Environment.CurrentDirectory = dir
             w.btnBBSave.PerformClick()
             Assert.Equal(w.rtbGfile.Text.TrimEnd(), File.ReadAllText(Path.Combine(dir, "G-FILE.TXT")).TrimEnd())
@@ -132,6 +138,9 @@ Public Class UtilityTests
             w.chkUseObserver.Checked = True
             w.btnExecute.PerformClick()
             Assert.Contains("ME                  USGS".PadRight(60) & "OBSERVER / AGENCY", w.rtbOutput.Text)
+            w.txtDObserver.Text = "JANE DOE" : w.txtDAgency.Text = "NGS BOULDER"
+            w.btnExecute.PerformClick()
+            Assert.Contains("JANE DOE            NGS BOULDER".PadRight(60) & "OBSERVER / AGENCY", w.rtbOutput.Text)
         End Using
     End Sub
 
