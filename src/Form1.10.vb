@@ -200,7 +200,7 @@ Partial Public Class Form1
 
                         'Find max and min values for lvwP2P1
                         Dim ListItem2 As ListViewItem
-                        ListItem2 = ListView2.Items.Add(ListView2.Items(ListView2.Items.Count - 1).Text)
+                        ListItem2 = ListView2.Items.Add(lvwAverage1.Text)
 
 
                         ListItem2.BackColor = Color.Beige
