@@ -4,7 +4,7 @@ Public Class StartTests
     <Fact>
     Public Sub ProgramStartsWithShippedListsAndSettings()
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        My.MySettings.Default.Reset()
+        Defaults()
         My.MySettings.Default.vSize = 2500
         My.MySettings.Default.echoTEQC = True
         Dim antennas As String() = Nothing, agencies As String() = Nothing : Dim sizeText As String = "" : Dim echo, showCmd As Boolean

@@ -25,7 +25,7 @@ Public Module Ui
     ''' <summary>A new Form1 shown, as the program shows it, in the folder of its data files.</summary>
     Public Function NewForm() As Form1
         Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
-        My.MySettings.Default.Reset()
+        Defaults()
         Reset()
         Reply(Nothing, "OK") ' a start with no data file would show a message box
         Dim f As New Form1()
@@ -34,6 +34,16 @@ Public Module Ui
         answers.Clear()
         Return f
     End Function
+
+    ''' <summary>
+    ''' The settings' shipped values, saved. Mono's Reset reloads what an earlier test saved.
+    ''' </summary>
+    Public Sub Defaults()
+        For Each p As Configuration.SettingsProperty In My.MySettings.Default.Properties
+            My.MySettings.Default(p.Name) = Convert.ChangeType(p.DefaultValue, p.PropertyType, Globalization.CultureInfo.InvariantCulture)
+        Next
+        My.MySettings.Default.Save()
+    End Sub
 
     Private Sub poll_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles poll.Tick
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
