@@ -54,7 +54,7 @@ Partial Class Form1
         Me.btnGetFiles = New System.Windows.Forms.Button()
         Me.btnCopy = New System.Windows.Forms.Button()
         Me.ListView1 = New System.Windows.Forms.ListView()
-        Me.btnTest = New System.Windows.Forms.Button()
+        Me.btnGetOutlookMail = New System.Windows.Forms.Button()
         Me.TabPage4 = New System.Windows.Forms.TabPage()
         Me.cbAgencies = New System.Windows.Forms.ComboBox()
         Me.btnBBSave = New System.Windows.Forms.Button()
@@ -156,7 +156,7 @@ Partial Class Form1
         Me.UtilitiesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.TGOFixToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ClearAllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.TestToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReconcileBGFilesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SubmitToOPUSToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.OPUSUtilitiesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GetVectorFilesToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
@@ -469,7 +469,7 @@ Partial Class Form1
         Me.tabUtilities.Controls.Add(Me.btnGetFiles)
         Me.tabUtilities.Controls.Add(Me.btnCopy)
         Me.tabUtilities.Controls.Add(Me.ListView1)
-        Me.tabUtilities.Controls.Add(Me.btnTest)
+        Me.tabUtilities.Controls.Add(Me.btnGetOutlookMail)
         Me.tabUtilities.Location = New System.Drawing.Point(4, 22)
         Me.tabUtilities.Name = "tabUtilities"
         Me.tabUtilities.Size = New System.Drawing.Size(659, 391)
@@ -648,15 +648,15 @@ Partial Class Form1
         Me.ListView1.TabIndex = 42
         Me.ListView1.UseCompatibleStateImageBehavior = False
         '
-        'btnTest
+        'btnGetOutlookMail
         '
-        Me.btnTest.Location = New System.Drawing.Point(24, 13)
-        Me.btnTest.Name = "btnTest"
-        Me.btnTest.Size = New System.Drawing.Size(98, 27)
-        Me.btnTest.TabIndex = 41
-        Me.btnTest.Text = "Get Outlook Mail"
-        Me.ToolTip1.SetToolTip(Me.btnTest, "tabulates OPUS results from your Outlook EMail Application")
-        Me.btnTest.UseVisualStyleBackColor = True
+        Me.btnGetOutlookMail.Location = New System.Drawing.Point(24, 13)
+        Me.btnGetOutlookMail.Name = "btnGetOutlookMail"
+        Me.btnGetOutlookMail.Size = New System.Drawing.Size(98, 27)
+        Me.btnGetOutlookMail.TabIndex = 41
+        Me.btnGetOutlookMail.Text = "Get Outlook Mail"
+        Me.ToolTip1.SetToolTip(Me.btnGetOutlookMail, "tabulates OPUS results from your Outlook EMail Application")
+        Me.btnGetOutlookMail.UseVisualStyleBackColor = True
         '
         'TabPage4
         '
@@ -1560,7 +1560,7 @@ Partial Class Form1
         '
         'UtilitiesToolStripMenuItem
         '
-        Me.UtilitiesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TGOFixToolStripMenuItem, Me.ClearAllToolStripMenuItem, Me.TestToolStripMenuItem, Me.SubmitToOPUSToolStripMenuItem, Me.OPUSUtilitiesToolStripMenuItem})
+        Me.UtilitiesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TGOFixToolStripMenuItem, Me.ClearAllToolStripMenuItem, Me.ReconcileBGFilesToolStripMenuItem, Me.SubmitToOPUSToolStripMenuItem, Me.OPUSUtilitiesToolStripMenuItem})
         Me.UtilitiesToolStripMenuItem.Name = "UtilitiesToolStripMenuItem"
         Me.UtilitiesToolStripMenuItem.Size = New System.Drawing.Size(53, 20)
         Me.UtilitiesToolStripMenuItem.Text = "Utilities"
@@ -1579,11 +1579,11 @@ Partial Class Form1
         Me.ClearAllToolStripMenuItem.Size = New System.Drawing.Size(174, 22)
         Me.ClearAllToolStripMenuItem.Text = "Clear All"
         '
-        'TestToolStripMenuItem
+        'ReconcileBGFilesToolStripMenuItem
         '
-        Me.TestToolStripMenuItem.Name = "TestToolStripMenuItem"
-        Me.TestToolStripMenuItem.Size = New System.Drawing.Size(174, 22)
-        Me.TestToolStripMenuItem.Text = "Reconcile B-G Files"
+        Me.ReconcileBGFilesToolStripMenuItem.Name = "ReconcileBGFilesToolStripMenuItem"
+        Me.ReconcileBGFilesToolStripMenuItem.Size = New System.Drawing.Size(174, 22)
+        Me.ReconcileBGFilesToolStripMenuItem.Text = "Reconcile B-G Files"
         '
         'SubmitToOPUSToolStripMenuItem
         '

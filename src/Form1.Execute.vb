@@ -8,11 +8,7 @@ Imports Outlook = Microsoft.Office.Interop.Outlook
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Despite its name, this method handles btnExecute.Click, not a click on Button1. Renaming or
-    ''' removing btnExecute breaks this Handles clause, while changes to Button1 leave it untouched.
-    ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExecute.Click
+    Private Sub btnExecute_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExecute.Click
         ' The click only forwards to teqcExe, so the execute button runs the same routine as any
         ' other caller of teqcExe.
         teqcExe()  'execute teqc

@@ -97,7 +97,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub btnTGOFix()
+    Private Sub tgoFix()
         ' The menu item is disabled after one run, and clearTEQC keeps it disabled.
         Call obsCorrection()
         TGOFixToolStripMenuItem.Enabled = False

@@ -44,7 +44,7 @@ Partial Class Form1
     Friend WithEvents btnQC2 As System.Windows.Forms.Button
     Friend WithEvents btnClear As System.Windows.Forms.Button
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents btnTest As System.Windows.Forms.Button
+    Friend WithEvents btnGetOutlookMail As System.Windows.Forms.Button
     Friend WithEvents tabUtilities As System.Windows.Forms.TabPage
     Friend WithEvents ListView1 As System.Windows.Forms.ListView
     Friend WithEvents btnCopy As System.Windows.Forms.Button

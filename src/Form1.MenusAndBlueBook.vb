@@ -70,7 +70,7 @@ Partial Public Class Form1
 
 
     Private Sub TGOFixToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TGOFixToolStripMenuItem.Click
-        btnTGOFix()
+        tgoFix()
 
     End Sub
 
@@ -78,7 +78,7 @@ Partial Public Class Form1
         clearTEQC()
     End Sub
 
-    Private Sub TestToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestToolStripMenuItem.Click
+    Private Sub ReconcileBGFilesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReconcileBGFilesToolStripMenuItem.Click
         ' The hidden page is inserted at the front of the tabs and shown.
         TabControl1.TabPages.Insert(0, TabPage4)
         TabControl1.SelectedTab = TabPage4

@@ -40,7 +40,7 @@ Partial Class Form1
     Friend WithEvents UtilitiesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents TGOFixToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ClearAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TestToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReconcileBGFilesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents lblBuild As System.Windows.Forms.Label
     Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
     Friend WithEvents rtbGfile As System.Windows.Forms.RichTextBox

@@ -6,7 +6,7 @@ Imports System.Data.SqlTypes
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button1_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim Files As IO.FileInfo()
 
 
@@ -330,7 +330,7 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub btnGetVectorFiles_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetVectorFiles.Click
+    Private Sub btnGetVectorFiles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetVectorFiles.Click
         GetVectorFiles()
     End Sub
 

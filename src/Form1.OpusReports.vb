@@ -5,7 +5,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub btnTest_Click(sender As System.Object, e As System.EventArgs) Handles btnTest.Click
+    Private Sub btnGetOutlookMail_Click(sender As System.Object, e As System.EventArgs) Handles btnGetOutlookMail.Click
         'Purpose:  Load in listview from OPUS solution mails in a picked Outlook folder
         '----------------------------------------------------------
 

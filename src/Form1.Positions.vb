@@ -521,7 +521,7 @@ Partial Public Class Form1
         open_Adjustment()
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         GetPosFiles()
     End Sub
 

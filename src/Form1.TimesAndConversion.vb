@@ -171,7 +171,7 @@ Partial Public Class Form1
 
         Return bool
     End Function
-    Private Sub Button1_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnConvertDIR.Click
+    Private Sub btnConvertDIR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnConvertDIR.Click
         Dim strPrompt As String
         Dim strtitle As String
         Dim response As Object
@@ -251,7 +251,7 @@ Partial Public Class Form1
         uStop = 1
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnTEQCDocumentation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         System.Diagnostics.Process.Start("http://facility.unavco.org/software/teqc/doc/UNAVCO_Teqc_Tutorial.pdf")
     End Sub
 

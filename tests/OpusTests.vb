@@ -77,10 +77,10 @@ Public Class OpusTests
     Public Sub GetOutlookMailReadsOnlyOpusSolutionMails()
         Using w As Form1 = OnTab()
             Reply(Nothing, "Cancel")
-            w.btnTest.PerformClick()
+            w.btnGetOutlookMail.PerformClick()
             Assert.Equal(0, w.ListView1.Items.Count)
             Reply(Data("mail"))
-            w.btnTest.PerformClick()
+            w.btnGetOutlookMail.PerformClick()
             Assert.Equal("2 Files Read", w.Label10.Text)
             Assert.Equal("site0710.15o| TRM57971.00|1.500|2015/03/12  08:30:00|2015/03/12  10:30:00|40 26 46.30200|0.004|105 10  5.12345|0.006|" &
                          "512345.678|987654.321|1620.123(m)|0.015|1637.456(m)|0.020|GEOID12|2011|IGS8|0.012|||AB1234|40 26 44.12345 N          |105 10 01.12345|",

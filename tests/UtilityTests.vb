@@ -48,7 +48,7 @@ Public Class UtilityTests
         Dim fLine As String = "F".PadRight(59) & "1001X2002  3003" & "      "
         File.WriteAllLines(g, {"<pre>G HEADER 1", "G HEADER 2", "G HEADER 3", fLine, "B NOT AN F LINE", "</pre>"})
         Using w As Form1 = NewForm()
-            w.TestToolStripMenuItem.PerformClick()
+            w.ReconcileBGFilesToolStripMenuItem.PerformClick()
             Assert.Same(w.TabPage4, w.TabControl1.SelectedTab)
             Assert.Same(w.TabPage4, w.TabControl1.TabPages(0))
             ' Mono keeps showing the page that was first before the insert: the user clicks
