@@ -3,10 +3,6 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region " Module 'View Vectors' "
-
-#Region " 1. GetVectorFiles() "
-
     ''' <summary>
     ''' Reads every .vec file in the chosen folder into ListView1. Then builds vector, Average
     ''' and P2P rows per location in ListView2 and refills ListView1 with one summary row per
@@ -19,8 +15,7 @@ Partial Public Class Form1
         Dim vecFilesInfo() As System.IO.FileInfo
         Dim dir As System.IO.DirectoryInfo
         Dim file As System.IO.FileInfo
-        Dim strDir As String
-        Dim averageGL1FL2 As Double
+        Dim avgLength As Double
 
         If txtDirectory.Text = "" Then
             'If no directory has been selected, force user to select directory
@@ -44,14 +39,13 @@ Partial Public Class Form1
             ListView1.Width = 900
             TabControl1.SelectedIndex = 2
             Call listview1_init(3)
-            strDir = ""
-            Dim vecReceiver As String = ""
-            Dim antType As String = ""
-            Dim sysType As String = ""
-            Dim timeStart As String = ""
-            Dim timeEnd As String = ""
-            Dim sampleInt As String = ""
-            Dim timeDuration As String = ""
+            Dim vecSession As String = ""
+            Dim vecStn1 As String = ""
+            Dim vecStn2 As String = ""
+            Dim vecDX As String = ""
+            Dim vecDY As String = ""
+            Dim vecDZ As String = ""
+            Dim vecLength As String = ""
 
             dir = New System.IO.DirectoryInfo(txtDirectory.Text)
             vecFilesInfo = dir.GetFiles("*.vec")
@@ -70,24 +64,24 @@ Partial Public Class Form1
                     ' These are fixed-width fields with 1-based positions 1-9, 11-14, 16-19,
                     ' 20-35, 41-56, 62-77 and 83-97. Characters between them are skipped. Mid
                     ' returns a shorter or empty string for a short line rather than failing.
-                    vecReceiver = Mid(line, 1, 9)
-                    antType = Mid(line, 11, 4)
-                    sysType = Mid(line, 16, 4)
-                    timeStart = Mid(line, 20, 16)
-                    timeEnd = Mid(line, 41, 16)
-                    sampleInt = Mid(line, 62, 16)
-                    timeDuration = Mid(line, 83, 15)
-                    ' The item text and column 8 are both timeDuration. The statistics later
+                    vecSession = Mid(line, 1, 9)
+                    vecStn1 = Mid(line, 11, 4)
+                    vecStn2 = Mid(line, 16, 4)
+                    vecDX = Mid(line, 20, 16)
+                    vecDY = Mid(line, 41, 16)
+                    vecDZ = Mid(line, 62, 16)
+                    vecLength = Mid(line, 83, 15)
+                    ' The item text and column 8 are both vecLength. The statistics later
                     ' read this field from column 0.
-                    Dim lvitem As ListViewItem = ListView1.Items.Add(timeDuration)
+                    Dim lvitem As ListViewItem = ListView1.Items.Add(vecLength)
                     lvitem.SubItems.Add(file.Name)
-                    lvitem.SubItems.Add(vecReceiver)
-                    lvitem.SubItems.Add(antType)
-                    lvitem.SubItems.Add(sysType)
-                    lvitem.SubItems.Add(timeStart)
-                    lvitem.SubItems.Add(timeEnd)
-                    lvitem.SubItems.Add(sampleInt)
-                    lvitem.SubItems.Add(timeDuration)
+                    lvitem.SubItems.Add(vecSession)
+                    lvitem.SubItems.Add(vecStn1)
+                    lvitem.SubItems.Add(vecStn2)
+                    lvitem.SubItems.Add(vecDX)
+                    lvitem.SubItems.Add(vecDY)
+                    lvitem.SubItems.Add(vecDZ)
+                    lvitem.SubItems.Add(vecLength)
                 Loop
                 sr.Close()
 
@@ -98,36 +92,32 @@ Partial Public Class Form1
             ListView1.Sort()
 
 
-            'Second module in View Stats will average and build stats for 
-            '   displaying the vectors.
-
             'Data within listview1 should be finished at this point.
             'Use the data to start setting listview2 data.
 
             'Setup variables so that showing the average vectors is succesful
             Dim vecCounter As Integer 'This is used to count the rows in listview2
             Dim vecIndex As Integer 'This is used to count the vectors of one location
-            Dim newvecRecvLLo As String = ""
-            Dim newvecStaLo As String = ""
-            Dim vSum As Double, vCnt As Double, vAverage As Double
-            Dim GL1FL2 As Double
-            Dim GL2FL1 As Double
-            Dim GL5FL1 As Double
-            Dim GL6FL2 As Double
-            Dim timeDur As String
-            Dim timeDifGL1FL2 As Double, timeDifGL2FL1 As Double
-            Dim timeDifGL5FL1 As Double, timeDifGL6FL2 As Double
-            Dim GL1FL2Array() As Double
-            Dim GL2FL1Array() As Double
-            Dim GL5FL1Array() As Double
-            Dim timedistArray() As Double
+            Dim newvecStn1 As String = ""
+            Dim newvecStn2 As String = ""
+            Dim avgDX As Double, avgDY As Double, avgDZ As Double
+            Dim p2pLength As Double
+            Dim p2pDX As Double
+            Dim p2pDY As Double
+            Dim p2pDZ As Double
+            Dim resLength As Double, resDX As Double
+            Dim resDY As Double, resDZ As Double
+            Dim dxArray() As Double
+            Dim dyArray() As Double
+            Dim dzArray() As Double
+            Dim lengthArray() As Double
 
 
 
             ListView2.Visible = True
             Dim value As Double
-            Dim vecP2PGL1FL2 As Double, vecP2PGL2FL1 As Double, vecP2Ptdist As Double
-            Dim vecP2PGL5FL1 As Double, vecP2PGL6FL2 As Double
+            Dim vecP2PDX As Double, vecP2PDY As Double, vecP2PLength As Double
+            Dim vecP2PDZ As Double
 
             Dim vecCount As Integer = 0 'Counts the number of vectors
             vecCounter = 0 'Counts the number of rows in listview2
@@ -138,17 +128,15 @@ Partial Public Class Form1
                 ' vectors of one location must be adjacent in ListView1's order. The previous
                 ' group is closed before the current row is added, which keeps the current row
                 ' out of its statistics.
-                If aVec.SubItems(3).Text <> newvecRecvLLo Or aVec.SubItems(4).Text <> newvecStaLo Then
+                If aVec.SubItems(3).Text <> newvecStn1 Or aVec.SubItems(4).Text <> newvecStn2 Then
                     'Condition for when new receiver location is added
                     'Display average first
-                    If newvecRecvLLo <> "" Then
-                        'Stop and find average here if newvecRecvLLo has a value
-                        timeDur = aVec.SubItems(6).Text
-                        'CODE for display average goes here
-                        vSum = vSum / vecIndex 'vecIndex is the count of 
-                        vCnt = vCnt / vecIndex 'the number of vectors between each location
-                        vAverage = vAverage / vecIndex
-                        averageGL1FL2 = averageGL1FL2 / vecIndex
+                    If newvecStn1 <> "" Then
+                        'Stop and find average here if newvecStn1 has a value
+                        avgDX = avgDX / vecIndex 'vecIndex is the count of 
+                        avgDY = avgDY / vecIndex 'the number of vectors between each location
+                        avgDZ = avgDZ / vecIndex
+                        avgLength = avgLength / vecIndex
 
                         Dim lvwAverage1 As ListViewItem
                         ' The Average and P2P rows take their item text from the closed group's
@@ -161,40 +149,40 @@ Partial Public Class Form1
                         lvwAverage1.SubItems.Add(" ")
                         lvwAverage1.SubItems.Add(" ")
                         value = 0
-                        ' All four arrays always have the same length, so timedistArray.Count
+                        ' All four arrays always have the same length, so lengthArray.Count
                         ' bounds each of these loops.
-                        For index As Integer = 0 To timedistArray.Count - 1
-                            value += GL1FL2Array(index)
+                        For index As Integer = 0 To lengthArray.Count - 1
+                            value += dxArray(index)
                         Next
                         ' vecIndex is at least 1 here because a row is always added before a
                         ' group can close, so this never divides by zero. For example, 2.0,
                         ' 2.2 and 2.6 give 6.8 / 3 = 2.2667.
-                        vSum = (value / vecIndex)
-                        lvwAverage1.SubItems.Add(vSum.ToString("F4"))
+                        avgDX = (value / vecIndex)
+                        lvwAverage1.SubItems.Add(avgDX.ToString("F4"))
                         lvwAverage1.SubItems.Add(" ")
 
                         value = 0
-                        For index As Integer = 0 To timedistArray.Count - 1
-                            value += GL2FL1Array(index)
+                        For index As Integer = 0 To lengthArray.Count - 1
+                            value += dyArray(index)
                         Next
-                        vCnt = (value / vecIndex)
-                        lvwAverage1.SubItems.Add(vCnt.ToString("F4"))
+                        avgDY = (value / vecIndex)
+                        lvwAverage1.SubItems.Add(avgDY.ToString("F4"))
                         lvwAverage1.SubItems.Add(" ")
 
                         value = 0
-                        For index As Integer = 0 To timedistArray.Count - 1
-                            value += GL5FL1Array(index)
+                        For index As Integer = 0 To lengthArray.Count - 1
+                            value += dzArray(index)
                         Next
-                        vAverage = (value / vecIndex)
-                        lvwAverage1.SubItems.Add(vAverage.ToString("F4"))
+                        avgDZ = (value / vecIndex)
+                        lvwAverage1.SubItems.Add(avgDZ.ToString("F4"))
                         lvwAverage1.SubItems.Add(" ")
 
                         value = 0
-                        For index As Integer = 0 To timedistArray.Count - 1
-                            value += timedistArray(index)
+                        For index As Integer = 0 To lengthArray.Count - 1
+                            value += lengthArray(index)
                         Next
-                        averageGL1FL2 = (value / vecIndex)
-                        lvwAverage1.SubItems.Add(averageGL1FL2.ToString("F4"))
+                        avgLength = (value / vecIndex)
+                        lvwAverage1.SubItems.Add(avgLength.ToString("F4"))
                         lvwAverage1.SubItems.Add(" ")
                         vecCounter += 1
 
@@ -211,33 +199,33 @@ Partial Public Class Form1
                         ListItem2.SubItems.Add(" ")
                         ' Peak-to-peak is the group's maximum minus its minimum: 2.0, 2.2 and
                         ' 2.6 give 0.6000. The arrays always hold at least one value here.
-                        vecP2PGL1FL2 = GL1FL2Array.Max() - GL1FL2Array.Min()
-                        ListItem2.SubItems.Add(vecP2PGL1FL2.ToString("F4"))
+                        vecP2PDX = dxArray.Max() - dxArray.Min()
+                        ListItem2.SubItems.Add(vecP2PDX.ToString("F4"))
                         ListItem2.SubItems.Add(" ")
 
-                        vecP2PGL2FL1 = GL2FL1Array.Max() - GL2FL1Array.Min()
-                        ListItem2.SubItems.Add(vecP2PGL2FL1.ToString("F4"))
+                        vecP2PDY = dyArray.Max() - dyArray.Min()
+                        ListItem2.SubItems.Add(vecP2PDY.ToString("F4"))
                         ListItem2.SubItems.Add(" ")
 
-                        vecP2PGL5FL1 = GL5FL1Array.Max() - GL5FL1Array.Min()
-                        ListItem2.SubItems.Add(vecP2PGL5FL1.ToString("F4"))
+                        vecP2PDZ = dzArray.Max() - dzArray.Min()
+                        ListItem2.SubItems.Add(vecP2PDZ.ToString("F4"))
                         ListItem2.SubItems.Add(" ")
 
-                        vecP2Ptdist = timedistArray.Max() - timedistArray.Min()
-                        ListItem2.SubItems.Add(vecP2Ptdist.ToString("F4"))
+                        vecP2PLength = lengthArray.Max() - lengthArray.Min()
+                        ListItem2.SubItems.Add(vecP2PLength.ToString("F4"))
                         ListItem2.SubItems.Add(" ")
 
                         vecCounter += 1
-                        For j As Integer = 0 To timedistArray.Count - 1
-                            value += timedistArray(j)
+                        For j As Integer = 0 To lengthArray.Count - 1
+                            value += lengthArray(j)
                             ' Each deviation is the average minus the vector's own value, so a
                             ' value above the average shows as negative: an average of 2.2667
                             ' and a value of 2.6 give -0.333. Columns 6, 8, 10 and 12 hold the
                             ' deviations of the values in columns 5, 7, 9 and 11.
-                            timeDifGL1FL2 = averageGL1FL2 - timedistArray(j)
-                            timeDifGL2FL1 = vSum - GL1FL2Array(j)
-                            timeDifGL5FL1 = vCnt - GL2FL1Array(j)
-                            timeDifGL6FL2 = vAverage - GL5FL1Array(j)
+                            resLength = avgLength - lengthArray(j)
+                            resDX = avgDX - dxArray(j)
+                            resDY = avgDY - dyArray(j)
+                            resDZ = avgDZ - dzArray(j)
 
                             ' Each closed group's vector rows sit just above its Average and
                             ' P2P rows. With n vectors and vecCounter rows so far, vector j is
@@ -245,28 +233,28 @@ Partial Public Class Form1
                             ' = 5 give rows 0, 1 and 2. This holds only while ListView2 keeps
                             ' insertion order and vecCounter equals its row count, so sorting
                             ' ListView2 must wait until every deviation is written.
-                            ListView2.Items.Item(vecCounter - 2 - (timedistArray.Count - j)).SubItems(6).Text = timeDifGL2FL1.ToString("F3")
-                            ListView2.Items.Item(vecCounter - 2 - (timedistArray.Count - j)).SubItems(8).Text = timeDifGL5FL1.ToString("F3")
-                            ListView2.Items.Item(vecCounter - 2 - (timedistArray.Count - j)).SubItems(10).Text = timeDifGL6FL2.ToString("F3")
-                            ListView2.Items.Item(vecCounter - 2 - (timedistArray.Count - j)).SubItems(12).Text = timeDifGL1FL2.ToString("F3")
+                            ListView2.Items.Item(vecCounter - 2 - (lengthArray.Count - j)).SubItems(6).Text = resDX.ToString("F3")
+                            ListView2.Items.Item(vecCounter - 2 - (lengthArray.Count - j)).SubItems(8).Text = resDY.ToString("F3")
+                            ListView2.Items.Item(vecCounter - 2 - (lengthArray.Count - j)).SubItems(10).Text = resDZ.ToString("F3")
+                            ListView2.Items.Item(vecCounter - 2 - (lengthArray.Count - j)).SubItems(12).Text = resLength.ToString("F3")
                         Next
 
                         vecIndex = 0 'set this to 0 to count again and set the arrays 
                         ' Each array is left with one zero element. The next row's ReDim
                         ' Preserve at index 0 overwrites it, so no zero enters the next
                         ' group's statistics.
-                        ReDim timedistArray(vecIndex), GL1FL2Array(vecIndex), GL2FL1Array(vecIndex), GL5FL1Array(vecIndex)
-                        vSum = 0
-                        vCnt = 0
-                        vAverage = 0
-                        averageGL1FL2 = 0
+                        ReDim lengthArray(vecIndex), dxArray(vecIndex), dyArray(vecIndex), dzArray(vecIndex)
+                        avgDX = 0
+                        avgDY = 0
+                        avgDZ = 0
+                        avgLength = 0
                     End If
                 End If
 
 
                 'listview2 needs some additions in order to show P2P and Max and Min values
-                newvecRecvLLo = aVec.SubItems(3).Text
-                newvecStaLo = aVec.SubItems(4).Text
+                newvecStn1 = aVec.SubItems(3).Text
+                newvecStn2 = aVec.SubItems(4).Text
 
                 Dim lvwVectors As ListViewItem
                 lvwVectors = ListView2.Items.Add(aVec.SubItems(0).Text)
@@ -285,31 +273,29 @@ Partial Public Class Form1
                 ' Adding text to a Double relies on Option Strict Off. Text that is not a
                 ' number, including an empty field from a short line, throws
                 ' InvalidCastException.
-                vSum = vSum + aVec.SubItems(5).Text
-                vCnt = vCnt + aVec.SubItems(6).Text
-                vAverage = vAverage + aVec.SubItems(7).Text
-                averageGL1FL2 = averageGL1FL2 + aVec.SubItems(8).Text
+                avgDX = avgDX + aVec.SubItems(5).Text
+                avgDY = avgDY + aVec.SubItems(6).Text
+                avgDZ = avgDZ + aVec.SubItems(7).Text
+                avgLength = avgLength + aVec.SubItems(8).Text
 
                 'First store past data and ReDim for one additional amount of space 
-                ReDim Preserve timedistArray(vecIndex), GL1FL2Array(vecIndex), GL2FL1Array(vecIndex), GL5FL1Array(vecIndex)
+                ReDim Preserve lengthArray(vecIndex), dxArray(vecIndex), dyArray(vecIndex), dzArray(vecIndex)
 
                 ' Multiplying by 1 converts the text to Double. Column 0 holds the same text
                 ' as column 8, so this array carries the values shown in column 11.
-                timedistArray(vecIndex) = aVec.SubItems(0).Text * 1
-                GL1FL2Array(vecIndex) = aVec.SubItems(5).Text * 1
-                GL2FL1Array(vecIndex) = aVec.SubItems(6).Text * 1
-                GL5FL1Array(vecIndex) = aVec.SubItems(7).Text * 1
+                lengthArray(vecIndex) = aVec.SubItems(0).Text * 1
+                dxArray(vecIndex) = aVec.SubItems(5).Text * 1
+                dyArray(vecIndex) = aVec.SubItems(6).Text * 1
+                dzArray(vecIndex) = aVec.SubItems(7).Text * 1
                 vecIndex = vecIndex + 1
                 vecCounter = vecCounter + 1
 
                 'vecCount tells which vector is where in the list
                 If vecCount = ListView1.Items.Count Then
-                    timeDur = aVec.SubItems(6).Text
-                    'CODE for display average goes here
-                    vSum = vSum / vecIndex 'vecIndex is the count of 
-                    vCnt = vCnt / vecIndex 'the number of vectors between each location
-                    vAverage = vAverage / vecIndex
-                    averageGL1FL2 = averageGL1FL2 / vecIndex
+                    avgDX = avgDX / vecIndex 'vecIndex is the count of 
+                    avgDY = avgDY / vecIndex 'the number of vectors between each location
+                    avgDZ = avgDZ / vecIndex
+                    avgLength = avgLength / vecIndex
 
                     Dim lvwAverage1 As ListViewItem
                     ' In this branch the item text comes from the group's last vector.
@@ -321,35 +307,35 @@ Partial Public Class Form1
                     lvwAverage1.SubItems.Add(" ")
                     lvwAverage1.SubItems.Add(" ")
                     value = 0
-                    For index As Integer = 0 To timedistArray.Count - 1
-                        value += GL1FL2Array(index)
+                    For index As Integer = 0 To lengthArray.Count - 1
+                        value += dxArray(index)
                     Next
-                    vSum = (value / vecIndex)
-                    lvwAverage1.SubItems.Add(vSum.ToString("F4"))
+                    avgDX = (value / vecIndex)
+                    lvwAverage1.SubItems.Add(avgDX.ToString("F4"))
                     lvwAverage1.SubItems.Add(" ")
 
                     value = 0
-                    For index As Integer = 0 To timedistArray.Count - 1
-                        value += GL2FL1Array(index)
+                    For index As Integer = 0 To lengthArray.Count - 1
+                        value += dyArray(index)
                     Next
-                    vCnt = (value / vecIndex)
-                    lvwAverage1.SubItems.Add(vCnt.ToString("F4"))
+                    avgDY = (value / vecIndex)
+                    lvwAverage1.SubItems.Add(avgDY.ToString("F4"))
                     lvwAverage1.SubItems.Add(" ")
 
                     value = 0
-                    For index As Integer = 0 To timedistArray.Count - 1
-                        value += GL5FL1Array(index)
+                    For index As Integer = 0 To lengthArray.Count - 1
+                        value += dzArray(index)
                     Next
-                    vAverage = (value / vecIndex)
-                    lvwAverage1.SubItems.Add(vAverage.ToString("F4"))
+                    avgDZ = (value / vecIndex)
+                    lvwAverage1.SubItems.Add(avgDZ.ToString("F4"))
                     lvwAverage1.SubItems.Add(" ")
 
                     value = 0
-                    For index As Integer = 0 To timedistArray.Count - 1
-                        value += timedistArray(index)
+                    For index As Integer = 0 To lengthArray.Count - 1
+                        value += lengthArray(index)
                     Next
-                    averageGL1FL2 = (value / vecIndex)
-                    lvwAverage1.SubItems.Add(averageGL1FL2.ToString("F4"))
+                    avgLength = (value / vecIndex)
+                    lvwAverage1.SubItems.Add(avgLength.ToString("F4"))
                     lvwAverage1.SubItems.Add(" ")
                     vecCounter += 1
 
@@ -362,33 +348,33 @@ Partial Public Class Form1
                     ListItem2.SubItems.Add(" ")
                     ListItem2.SubItems.Add(" ")
                     ListItem2.SubItems.Add(" ")
-                    vecP2PGL1FL2 = GL1FL2Array.Max() - GL1FL2Array.Min()
-                    ListItem2.SubItems.Add(vecP2PGL1FL2.ToString("F4"))
+                    vecP2PDX = dxArray.Max() - dxArray.Min()
+                    ListItem2.SubItems.Add(vecP2PDX.ToString("F4"))
                     ListItem2.SubItems.Add(" ")
 
-                    vecP2PGL2FL1 = GL2FL1Array.Max() - GL2FL1Array.Min()
-                    ListItem2.SubItems.Add(vecP2PGL2FL1.ToString("F4"))
+                    vecP2PDY = dyArray.Max() - dyArray.Min()
+                    ListItem2.SubItems.Add(vecP2PDY.ToString("F4"))
                     ListItem2.SubItems.Add(" ")
 
-                    vecP2PGL5FL1 = GL5FL1Array.Max() - GL5FL1Array.Min()
-                    ListItem2.SubItems.Add(vecP2PGL5FL1.ToString("F4"))
+                    vecP2PDZ = dzArray.Max() - dzArray.Min()
+                    ListItem2.SubItems.Add(vecP2PDZ.ToString("F4"))
                     ListItem2.SubItems.Add(" ")
 
-                    vecP2Ptdist = timedistArray.Max() - timedistArray.Min()
-                    ListItem2.SubItems.Add(vecP2Ptdist.ToString("F4"))
+                    vecP2PLength = lengthArray.Max() - lengthArray.Min()
+                    ListItem2.SubItems.Add(vecP2PLength.ToString("F4"))
                     ListItem2.SubItems.Add(" ")
 
                     vecCounter += 1
-                    For j As Integer = 0 To timedistArray.Count - 1
-                        value += timedistArray(j)
-                        timeDifGL1FL2 = averageGL1FL2 - timedistArray(j)
-                        timeDifGL2FL1 = vSum - GL1FL2Array(j)
-                        timeDifGL5FL1 = vCnt - GL2FL1Array(j)
-                        timeDifGL6FL2 = vAverage - GL5FL1Array(j)
-                        ListView2.Items.Item(vecCounter - 2 - (timedistArray.Count - j)).SubItems(6).Text = timeDifGL2FL1.ToString("F3")
-                        ListView2.Items.Item(vecCounter - 2 - (timedistArray.Count - j)).SubItems(8).Text = timeDifGL5FL1.ToString("F3")
-                        ListView2.Items.Item(vecCounter - 2 - (timedistArray.Count - j)).SubItems(10).Text = timeDifGL6FL2.ToString("F3")
-                        ListView2.Items.Item(vecCounter - 2 - (timedistArray.Count - j)).SubItems(12).Text = timeDifGL1FL2.ToString("F3")
+                    For j As Integer = 0 To lengthArray.Count - 1
+                        value += lengthArray(j)
+                        resLength = avgLength - lengthArray(j)
+                        resDX = avgDX - dxArray(j)
+                        resDY = avgDY - dyArray(j)
+                        resDZ = avgDZ - dzArray(j)
+                        ListView2.Items.Item(vecCounter - 2 - (lengthArray.Count - j)).SubItems(6).Text = resDX.ToString("F3")
+                        ListView2.Items.Item(vecCounter - 2 - (lengthArray.Count - j)).SubItems(8).Text = resDY.ToString("F3")
+                        ListView2.Items.Item(vecCounter - 2 - (lengthArray.Count - j)).SubItems(10).Text = resDZ.ToString("F3")
+                        ListView2.Items.Item(vecCounter - 2 - (lengthArray.Count - j)).SubItems(12).Text = resLength.ToString("F3")
                     Next
                 End If
 
@@ -417,34 +403,34 @@ Partial Public Class Form1
             For Each vAvgVector As ListViewItem In ListView2.Items
 
                 If vAvgVector.SubItems(1).Text = "P2P" Then
-                    ' Column 11 goes to GL1FL2, and columns 5, 7 and 9 go to GL2FL1, GL5FL1
-                    ' and GL6FL2. The summary pairs each average with the P2P of the same
+                    ' Column 11 goes to p2pLength, and columns 5, 7 and 9 go to p2pDX, p2pDY
+                    ' and p2pDZ. The summary pairs each average with the P2P of the same
                     ' column.
-                    GL1FL2 = vAvgVector.SubItems(11).Text
-                    GL2FL1 = vAvgVector.SubItems(5).Text
-                    GL5FL1 = vAvgVector.SubItems(7).Text
-                    GL6FL2 = vAvgVector.SubItems(9).Text
-                    Dim lvitem As ListViewItem = ListView1.Items.Add(newvecRecvLLo)
-                    lvitem.SubItems.Add(newvecStaLo)
-                    lvitem.SubItems.Add(vSum.ToString("F4"))
-                    lvitem.SubItems.Add(GL2FL1.ToString("F4"))
-                    lvitem.SubItems.Add(vCnt.ToString("F4"))
-                    lvitem.SubItems.Add(GL5FL1.ToString("F4"))
-                    lvitem.SubItems.Add(vAverage.ToString("F4"))
-                    lvitem.SubItems.Add(GL6FL2.ToString("F4"))
-                    lvitem.SubItems.Add(averageGL1FL2)
-                    lvitem.SubItems.Add(GL1FL2.ToString("F4"))
+                    p2pLength = vAvgVector.SubItems(11).Text
+                    p2pDX = vAvgVector.SubItems(5).Text
+                    p2pDY = vAvgVector.SubItems(7).Text
+                    p2pDZ = vAvgVector.SubItems(9).Text
+                    Dim lvitem As ListViewItem = ListView1.Items.Add(newvecStn1)
+                    lvitem.SubItems.Add(newvecStn2)
+                    lvitem.SubItems.Add(avgDX.ToString("F4"))
+                    lvitem.SubItems.Add(p2pDX.ToString("F4"))
+                    lvitem.SubItems.Add(avgDY.ToString("F4"))
+                    lvitem.SubItems.Add(p2pDY.ToString("F4"))
+                    lvitem.SubItems.Add(avgDZ.ToString("F4"))
+                    lvitem.SubItems.Add(p2pDZ.ToString("F4"))
+                    lvitem.SubItems.Add(avgLength)
+                    lvitem.SubItems.Add(p2pLength.ToString("F4"))
 
                 ElseIf vAvgVector.SubItems(1).Text = "Average" Then
                     ' Averages are read back from their F4 text, so they carry only four
                     ' decimals.
-                    averageGL1FL2 = vAvgVector.SubItems(11).Text
-                    vSum = vAvgVector.SubItems(5).Text
-                    vCnt = vAvgVector.SubItems(7).Text
-                    vAverage = vAvgVector.SubItems(9).Text
+                    avgLength = vAvgVector.SubItems(11).Text
+                    avgDX = vAvgVector.SubItems(5).Text
+                    avgDY = vAvgVector.SubItems(7).Text
+                    avgDZ = vAvgVector.SubItems(9).Text
                 Else
-                    newvecRecvLLo = vAvgVector.SubItems(3).Text
-                    newvecStaLo = vAvgVector.SubItems(4).Text
+                    newvecStn1 = vAvgVector.SubItems(3).Text
+                    newvecStn2 = vAvgVector.SubItems(4).Text
                 End If
 
             Next
@@ -453,13 +439,5 @@ Partial Public Class Form1
 
         End If
     End Sub 'getvectorfiles
-
-#End Region '1. GetVectorFiles
-
-#End Region 'view vectors
-
-#Region " Windows Controls "
-
-#End Region 'end windows controls
 
 End Class
