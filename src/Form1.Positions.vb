@@ -2,20 +2,20 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub GetPosFiles()
-        Dim sec, db, lb, hb, errAvg, locLat, locLon As Double
+        Dim sec, yAvg, xAvg, hb, zAvg, locLat, locLon As Double
         Dim locLatX, locLonX As String
-        Dim latArray(), lonArray(), hbArray(), hortArray(), vertArray(), horzErr() As Double
-        Dim latDev, lonDev, hbDev, lbDev, dbDev, errDev As Double
+        Dim latArray(), lonArray(), hbArray(), xArray(), yArray(), zArray() As Double
+        Dim latDev, lonDev, hbDev, xDev, yDev, zDev As Double
         Dim tot As Integer
-        Dim locSVNo As String
-        Dim locLat1 As String = ""
-        Dim locLon1 As String = ""
-        Dim locHb1 As String = ""
-        Dim locSeconds As String = ""
-        Dim locLb As String = ""
-        Dim locDb As String = ""
-        Dim locHorzErr As String = ""
-        Dim locVertErr As String = ""
+        Dim markName As String
+        Dim locSession As String = ""
+        Dim locLatDms As String = ""
+        Dim locLonDms As String = ""
+        Dim locMark As String = ""
+        Dim locHeight As String = ""
+        Dim locX As String = ""
+        Dim locY As String = ""
+        Dim locZ As String = ""
         Dim locSVS As ListViewItem
         Dim locSVS_No_Rows As ListViewItem
         Dim count1 As Integer = 0
@@ -62,23 +62,23 @@ Partial Public Class Form1
 
                 strLine = sr.ReadLine()
                 'Parse the string
-                locSeconds = Mid(strLine, 1, 4)
-                locLat1 = Mid(strLine, 12, 8)
-                locLon1 = Mid(strLine, 23, 14)
-                locHb1 = Mid(strLine, 39, 16)
-                locLb = Mid(strLine, 58, 10)
-                locDb = Mid(strLine, 73, 13)
-                locHorzErr = Mid(strLine, 90, 13)
-                locVertErr = Mid(strLine, 107, 13)
+                locMark = Mid(strLine, 1, 4)
+                locSession = Mid(strLine, 12, 8)
+                locLatDms = Mid(strLine, 23, 14)
+                locLonDms = Mid(strLine, 39, 16)
+                locHeight = Mid(strLine, 58, 10)
+                locX = Mid(strLine, 73, 13)
+                locY = Mid(strLine, 90, 13)
+                locZ = Mid(strLine, 107, 13)
 
-                locSVS = ListView1.Items.Add(locSeconds)
-                locSVS.SubItems.Add(locLat1)
-                locSVS.SubItems.Add(locLon1)
-                locSVS.SubItems.Add(locHb1)
-                locSVS.SubItems.Add(locLb)
-                locSVS.SubItems.Add(locDb)
-                locSVS.SubItems.Add(locHorzErr)
-                locSVS.SubItems.Add(locVertErr)
+                locSVS = ListView1.Items.Add(locMark)
+                locSVS.SubItems.Add(locSession)
+                locSVS.SubItems.Add(locLatDms)
+                locSVS.SubItems.Add(locLonDms)
+                locSVS.SubItems.Add(locHeight)
+                locSVS.SubItems.Add(locX)
+                locSVS.SubItems.Add(locY)
+                locSVS.SubItems.Add(locZ)
 
             End While
             sr.Close()
@@ -87,21 +87,21 @@ Partial Public Class Form1
         txtDirectory.Text = ""
         ' The count covers rows from all files read.
         Label10.Text = ListView1.Items.Count & " Positions Read"
-        locSeconds = ""
-        locLat1 = ""
+        locMark = ""
+        locSession = ""
         ListView2.Visible = True
         tot = 0
         h = 0
         For Each locSVS_No_Rows In ListView1.Items
             tot = tot + 1
 
-            ' Rows are grouped by the text of the first column, so epochs sharing a time must be
+            ' Rows are grouped by the text of the first column, so positions of one mark must be
             ' adjacent in ListView1. A change of text closes the previous group.
-            If locSVS_No_Rows.SubItems(0).Text <> locSeconds Then
+            If locSVS_No_Rows.SubItems(0).Text <> locMark Then
 
                 ' On the very first row there is no open group yet, so nothing is summarised.
-                If locSeconds <> "" Then
-                    locSVS = ListView2.Items.Add(locSeconds)
+                If locMark <> "" Then
+                    locSVS = ListView2.Items.Add(locMark)
                     locSVS.BackColor = Color.Bisque
                     locSVS.SubItems.Add("Avg")
                     locSVS.SubItems.Add(" ")
@@ -132,32 +132,32 @@ Partial Public Class Form1
                     locSVS.SubItems.Add(" ")
                     sec = 0
                     For k = 0 To lonArray.Count - 1
-                        sec = sec + hortArray(k)
+                        sec = sec + xArray(k)
                     Next
-                    lb = sec / count1
-                    locSVS.SubItems.Add(lb.ToString("F4"))
+                    xAvg = sec / count1
+                    locSVS.SubItems.Add(xAvg.ToString("F4"))
                     locSVS.SubItems.Add(" ")
                     sec = 0
                     For k = 0 To lonArray.Count - 1
-                        sec = sec + vertArray(k)
+                        sec = sec + yArray(k)
                     Next
-                    db = sec / count1
-                    locSVS.SubItems.Add(db.ToString("F4"))
+                    yAvg = sec / count1
+                    locSVS.SubItems.Add(yAvg.ToString("F4"))
                     locSVS.SubItems.Add(" ")
                     sec = 0
                     For k = 0 To lonArray.Count - 1
-                        sec = sec + horzErr(k)
+                        sec = sec + zArray(k)
                     Next
-                    errAvg = sec / count1
-                    locSVS.SubItems.Add(errAvg.ToString("F4"))
+                    zAvg = sec / count1
+                    locSVS.SubItems.Add(zAvg.ToString("F4"))
                     locSVS.SubItems.Add(" ")
                     h = h + 1
                     'Peak 2 Peak
-                    locSVS = ListView2.Items.Add(locSeconds)
+                    locSVS = ListView2.Items.Add(locMark)
                     locSVS.BackColor = Color.Beige
                     locSVS.SubItems.Add("P2P")
                     locSVS.SubItems.Add(" ")
-                    ' Peak-to-peak is the spread within the group. An array holding one epoch
+                    ' Peak-to-peak is the spread within the group. An array holding one position
                     ' gives 0.
                     Max = latArray.Max() - latArray.Min()
                     locSVS.SubItems.Add(Max.ToString("F5"))
@@ -168,13 +168,13 @@ Partial Public Class Form1
                     Max = hbArray.Max() - hbArray.Min()
                     locSVS.SubItems.Add(Max.ToString("F4"))
                     locSVS.SubItems.Add(" ")
-                    Max = hortArray.Max() - hortArray.Min()
+                    Max = xArray.Max() - xArray.Min()
                     locSVS.SubItems.Add(Max.ToString("F4"))
                     locSVS.SubItems.Add(" ")
-                    Max = vertArray.Max() - vertArray.Min()
+                    Max = yArray.Max() - yArray.Min()
                     locSVS.SubItems.Add(Max.ToString("F4"))
                     locSVS.SubItems.Add(" ")
-                    Max = horzErr.Max() - horzErr.Min()
+                    Max = zArray.Max() - zArray.Min()
                     locSVS.SubItems.Add(Max.ToString("F4"))
                     locSVS.SubItems.Add(" ")
 
@@ -187,22 +187,22 @@ Partial Public Class Form1
                         latDev = locLat - latArray(k)
                         lonDev = locLon - lonArray(k)
                         hbDev = hb - hbArray(k)
-                        lbDev = lb - hortArray(k)
-                        dbDev = db - vertArray(k)
-                        errDev = errAvg - horzErr(k)
+                        xDev = xAvg - xArray(k)
+                        yDev = yAvg - yArray(k)
+                        zDev = zAvg - zArray(k)
                         ' h is the number of rows added to ListView2 so far, and the Avg and P2P
                         ' rows have just raised it by 2, so this index reaches back to the k-th
-                        ' epoch row of the closed group. With a group of 3 epoch rows at 0..2, h
+                        ' position row of the closed group. With a group of 3 position rows at 0..2, h
                         ' is 5 here: k=0 gives 5-2-3=0 and k=2 gives 2. Every row added must bump
                         ' h, or these writes land on the wrong rows.
                         ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(4).Text = latDev.ToString("F5")
                         ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(6).Text = lonDev.ToString("F5")
                         ' The deviations go into the blank slots 4, 6, 8, 10, 12 and 14 that each
-                        ' epoch row reserved with empty subitems when it was added.
+                        ' position row reserved with empty subitems when it was added.
                         ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(8).Text = hbDev.ToString("F4")
-                        ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(10).Text = lbDev.ToString("F4")
-                        ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(12).Text = dbDev.ToString("F4")
-                        ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(14).Text = errDev.ToString("F4")
+                        ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(10).Text = xDev.ToString("F4")
+                        ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(12).Text = yDev.ToString("F4")
+                        ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(14).Text = zDev.ToString("F4")
                     Next
 
                     'Reset counter & Arrays to zero
@@ -212,18 +212,18 @@ Partial Public Class Form1
                     ReDim latArray(count1)
                     ReDim lonArray(count1)
                     ReDim hbArray(count1)
-                    ReDim hortArray(count1)
-                    ReDim vertArray(count1)
-                    ReDim horzErr(count1)
-                    lb = 0
-                    db = 0
-                    errAvg = 0
+                    ReDim xArray(count1)
+                    ReDim yArray(count1)
+                    ReDim zArray(count1)
+                    xAvg = 0
+                    yAvg = 0
+                    zAvg = 0
                     locLatX = CStr(0)
 
                 End If
             End If
 
-            locSeconds = locSVS_No_Rows.SubItems(0).Text
+            locMark = locSVS_No_Rows.SubItems(0).Text
 
             locSVS = ListView2.Items.Add(locSVS_No_Rows.SubItems(0).Text)
 
@@ -242,9 +242,9 @@ Partial Public Class Form1
             locSVS.SubItems.Add(locSVS_No_Rows.SubItems(7).Text)
             locSVS.SubItems.Add("")
 
-            lb = lb + CDbl(locSVS_No_Rows.SubItems(5).Text)
-            db = db + CDbl(locSVS_No_Rows.SubItems(6).Text)
-            errAvg = errAvg + CDbl(locSVS_No_Rows.SubItems(7).Text)
+            xAvg = xAvg + CDbl(locSVS_No_Rows.SubItems(5).Text)
+            yAvg = yAvg + CDbl(locSVS_No_Rows.SubItems(6).Text)
+            zAvg = zAvg + CDbl(locSVS_No_Rows.SubItems(7).Text)
             locLatX = locLatX + locSVS_No_Rows.SubItems(7).Text
 
             ' All six arrays grow together by one slot per row, so they always have count1
@@ -253,23 +253,23 @@ Partial Public Class Form1
             ReDim Preserve latArray(count1)
             ReDim Preserve lonArray(count1)
             ReDim Preserve hbArray(count1)
-            ReDim Preserve hortArray(count1)
-            ReDim Preserve vertArray(count1)
-            ReDim Preserve horzErr(count1)
+            ReDim Preserve xArray(count1)
+            ReDim Preserve yArray(count1)
+            ReDim Preserve zArray(count1)
 
             ' Angle text becomes signed seconds so averages and ranges use one unit. The "* 1"
             ' turns the cell text into a number.
             latArray(count1) = dmsTOsecs(locSVS_No_Rows.SubItems(2).Text) * 1
             lonArray(count1) = dmsTOsecs(locSVS_No_Rows.SubItems(3).Text) * 1
             hbArray(count1) = (locSVS_No_Rows.SubItems(4).Text) * 1
-            hortArray(count1) = (locSVS_No_Rows.SubItems(5).Text) * 1
-            vertArray(count1) = (locSVS_No_Rows.SubItems(6).Text) * 1
-            horzErr(count1) = (locSVS_No_Rows.SubItems(7).Text) * 1
+            xArray(count1) = (locSVS_No_Rows.SubItems(5).Text) * 1
+            yArray(count1) = (locSVS_No_Rows.SubItems(6).Text) * 1
+            zArray(count1) = (locSVS_No_Rows.SubItems(7).Text) * 1
 
             count1 = count1 + 1
             h = h + 1
 
-            ' Only the last row of ListView1 reaches this, and no later time change will close its
+            ' Only the last row of ListView1 reaches this, and no later change of mark will close its
             ' group, so the final group is summarised here.
             If tot = ListView1.Items.Count Then
 
@@ -303,24 +303,24 @@ Partial Public Class Form1
                 locSVS.SubItems.Add(" ")
                 sec = 0
                 For k = 0 To latArray.Count - 1
-                    sec = sec + hortArray(k)
+                    sec = sec + xArray(k)
                 Next
-                lb = sec / count1
-                locSVS.SubItems.Add(lb.ToString("F4"))
+                xAvg = sec / count1
+                locSVS.SubItems.Add(xAvg.ToString("F4"))
                 locSVS.SubItems.Add(" ")
                 sec = 0
                 For k = 0 To latArray.Count - 1
-                    sec = sec + vertArray(k)
+                    sec = sec + yArray(k)
                 Next
-                db = sec / count1
-                locSVS.SubItems.Add(db.ToString("F4"))
+                yAvg = sec / count1
+                locSVS.SubItems.Add(yAvg.ToString("F4"))
                 locSVS.SubItems.Add(" ")
                 sec = 0
                 For k = 0 To latArray.Count - 1
-                    sec = sec + horzErr(k)
+                    sec = sec + zArray(k)
                 Next
-                errAvg = sec / count1
-                locSVS.SubItems.Add(errAvg.ToString("F4"))
+                zAvg = sec / count1
+                locSVS.SubItems.Add(zAvg.ToString("F4"))
                 locSVS.SubItems.Add(" ")
                 sec = 0
                 For k = 0 To latArray.Count - 1
@@ -345,13 +345,13 @@ Partial Public Class Form1
                 Max = hbArray.Max() - hbArray.Min()
                 locSVS.SubItems.Add(Max.ToString("F4"))
                 locSVS.SubItems.Add(" ")
-                Max = hortArray.Max() - hortArray.Min()
+                Max = xArray.Max() - xArray.Min()
                 locSVS.SubItems.Add(Max.ToString("F4"))
                 locSVS.SubItems.Add(" ")
-                Max = vertArray.Max() - vertArray.Min()
+                Max = yArray.Max() - yArray.Min()
                 locSVS.SubItems.Add(Max.ToString("F4"))
                 locSVS.SubItems.Add(" ")
-                Max = horzErr.Max() - horzErr.Min()
+                Max = zArray.Max() - zArray.Min()
                 locSVS.SubItems.Add(Max.ToString("F4"))
                 locSVS.SubItems.Add(" ")
                 h = h + 1
@@ -363,18 +363,18 @@ Partial Public Class Form1
                     latDev = locLat - latArray(k)
                     lonDev = locLon - lonArray(k)
                     hbDev = hb - hbArray(k)
-                    lbDev = lb - hortArray(k)
-                    dbDev = db - vertArray(k)
-                    errDev = errAvg - horzErr(k)
+                    xDev = xAvg - xArray(k)
+                    yDev = yAvg - yArray(k)
+                    zDev = zAvg - zArray(k)
 
                     ' Same back-indexing as the group closed above. h must match ListView2's row
-                    ' count for the final group's epoch rows to receive their deviations.
+                    ' count for the final group's position rows to receive their deviations.
                     ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(4).Text = latDev.ToString("F5")
                     ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(6).Text = lonDev.ToString("F5")
                     ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(8).Text = hbDev.ToString("F4")
-                    ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(10).Text = lbDev.ToString("F4")
-                    ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(12).Text = dbDev.ToString("F4")
-                    ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(14).Text = errDev.ToString("F4")
+                    ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(10).Text = xDev.ToString("F4")
+                    ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(12).Text = yDev.ToString("F4")
+                    ListView2.Items(h - 2 - (latArray.Count - k)).SubItems(14).Text = zDev.ToString("F4")
                 Next
 
             End If
@@ -389,7 +389,7 @@ Partial Public Class Form1
         ListView2.Visible = True
 
         ' This pass relies on each P2P row coming after its Avg row. The Avg branch holds the
-        ' averages and the plain branch holds the time, and the P2P branch writes them out as one
+        ' averages and the plain branch holds the mark, and the P2P branch writes them out as one
         ' summary row.
         For Each locRow In ListView2.Items
             If locRow.SubItems(1).Text = "P2P" Then
@@ -397,23 +397,23 @@ Partial Public Class Form1
                 latDev = CDbl(locRow.SubItems(3).Text)
                 lonDev = CDbl(locRow.SubItems(5).Text)
                 hbDev = CDbl(locRow.SubItems(7).Text)
-                lbDev = CDbl(locRow.SubItems(9).Text)
-                dbDev = CDbl(locRow.SubItems(11).Text)
-                errDev = CDbl(locRow.SubItems(13).Text)
+                xDev = CDbl(locRow.SubItems(9).Text)
+                yDev = CDbl(locRow.SubItems(11).Text)
+                zDev = CDbl(locRow.SubItems(13).Text)
 
-                allSVs = ListView1.Items.Add(locSVNo)
+                allSVs = ListView1.Items.Add(markName)
                 allSVs.SubItems.Add(locLatX)
                 allSVs.SubItems.Add(latDev.ToString("F5"))
                 allSVs.SubItems.Add(locLonX)
                 allSVs.SubItems.Add(lonDev.ToString("F5"))
                 allSVs.SubItems.Add(CStr(hb))
                 allSVs.SubItems.Add(hbDev.ToString("F4"))
-                allSVs.SubItems.Add(lb.ToString("F4"))
-                allSVs.SubItems.Add(lbDev.ToString("F4"))
-                allSVs.SubItems.Add(db.ToString("F4"))
-                allSVs.SubItems.Add(dbDev.ToString("F4"))
-                allSVs.SubItems.Add(errAvg.ToString("F4"))
-                allSVs.SubItems.Add(errDev.ToString("F4"))
+                allSVs.SubItems.Add(xAvg.ToString("F4"))
+                allSVs.SubItems.Add(xDev.ToString("F4"))
+                allSVs.SubItems.Add(yAvg.ToString("F4"))
+                allSVs.SubItems.Add(yDev.ToString("F4"))
+                allSVs.SubItems.Add(zAvg.ToString("F4"))
+                allSVs.SubItems.Add(zDev.ToString("F4"))
 
             Else
                 If locRow.SubItems(1).Text = "Avg" Then
@@ -421,11 +421,11 @@ Partial Public Class Form1
                     locLatX = locRow.SubItems(3).Text
                     locLonX = locRow.SubItems(5).Text
                     hb = CDbl(locRow.SubItems(7).Text)
-                    lb = CDbl(locRow.SubItems(9).Text)
-                    db = CDbl(locRow.SubItems(11).Text)
-                    errAvg = CDbl(locRow.SubItems(13).Text)
+                    xAvg = CDbl(locRow.SubItems(9).Text)
+                    yAvg = CDbl(locRow.SubItems(11).Text)
+                    zAvg = CDbl(locRow.SubItems(13).Text)
                 Else
-                    locSVNo = locRow.SubItems(0).Text
+                    markName = locRow.SubItems(0).Text
                 End If
             End If
         Next
