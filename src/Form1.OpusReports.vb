@@ -59,10 +59,10 @@ Partial Public Class Form1
                 Dim xellHgt As String = ""
                 Dim xortho As String = ""
                 Dim xarpHgtRmsFt As String = ""
-                Dim xobsUsed As String = ""
+                Dim xDOPinterp As String = ""
                 Dim xM As String = ""
                 Dim xave As String = ""
-                Dim xDOP As String = ""
+                Dim xmetrics As String = ""
                 Dim xpublishedPID As String = ""
                 Dim xpublishedLat As String = ""
                 Dim xpublishedLon As String = ""
@@ -74,10 +74,10 @@ Partial Public Class Form1
                 Dim xEMAIL As String = ""
                 Dim xCC As String = ""
                 Dim xBCC As String = ""
-                Dim xCalibration As String = ""
+                Dim xobsUsed As String = ""
                 Dim xnorthing As String = ""
                 Dim xeasting As String = ""
-                Dim x2007 As String = ""
+                Dim xfixedAmb As String = ""
 
                 Dim strbody As String = objMailItem.Body
                 ' vbCrLf is passed where Split expects characters, so only the carriage return
@@ -94,10 +94,10 @@ Partial Public Class Form1
                     End If
                     If Mid(vPhrase(x), 4, 10) = "ANT NAME: " Then
                         xantDome = Mid(vPhrase(x), 13, 12)
-                        x2007 = Mid(vPhrase(x), 79, 4)
+                        xfixedAmb = Mid(vPhrase(x), 79, 4)
                     End If
                     If Mid(vPhrase(x), 4, 10) = "NAV FILE: " Then
-                        xCalibration = Mid(vPhrase(x), 79, 4)
+                        xobsUsed = Mid(vPhrase(x), 79, 4)
                     End If
                     ' The START and STOP labels both end at column 59, so both times begin at
                     ' column 60.
@@ -165,11 +165,11 @@ Partial Public Class Form1
                 lvItems.SubItems.Add(xortho)
                 lvItems.SubItems.Add(xave)
                 lvItems.SubItems.Add(xM)
-                lvItems.SubItems.Add(x2007)
-                lvItems.SubItems.Add(xCalibration)
-                lvItems.SubItems.Add(xarpHgtRmsFt)
+                lvItems.SubItems.Add(xfixedAmb)
                 lvItems.SubItems.Add(xobsUsed)
-                lvItems.SubItems.Add(xDOP)
+                lvItems.SubItems.Add(xarpHgtRmsFt)
+                lvItems.SubItems.Add(xDOPinterp)
+                lvItems.SubItems.Add(xmetrics)
                 lvItems.SubItems.Add(xpublishedPID)
                 lvItems.SubItems.Add(xpublishedLat)
                 lvItems.SubItems.Add(xpublishedLon)
@@ -274,7 +274,7 @@ Partial Public Class Form1
             Dim xobsUsed As String = ""
             Dim xM As String = ""
             Dim xave As String = ""
-            Dim xDOP As String = ""
+            Dim xfixedAmb As String = ""
             Dim xDOPinterp As String = ""
             Dim xOPUSnumber As String = ""
             Dim xpositionStdLat As String = ""
@@ -380,8 +380,8 @@ Partial Public Class Form1
                 End If
 
                 If InStr(strBuffer, "AMB: ") <> 0 Then
-                    xDOP = Trim(Mid(strBuffer, InStr(strBuffer, "AMB: ") + 23, 5))
-                    If InStr(strBuffer, "%") < 1 Then xDOP = objStream.ReadLine
+                    xfixedAmb = Trim(Mid(strBuffer, InStr(strBuffer, "AMB: ") + 23, 5))
+                    If InStr(strBuffer, "%") < 1 Then xfixedAmb = objStream.ReadLine
                 End If
 
                 If InStr(strBuffer, "dop from interpolation is    ") <> 0 Then
@@ -412,7 +412,7 @@ Partial Public Class Form1
             lvItems.SubItems.Add(xortho)
             lvItems.SubItems.Add(xave)
             lvItems.SubItems.Add(xM)
-            lvItems.SubItems.Add(xDOP)
+            lvItems.SubItems.Add(xfixedAmb)
             lvItems.SubItems.Add(xobsUsed)
             lvItems.SubItems.Add(xARPheightStd)
             lvItems.SubItems.Add(xDOPinterp)
