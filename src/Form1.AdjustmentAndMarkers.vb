@@ -17,42 +17,22 @@ Partial Public Class Form1
         ' Shows the third tab, so the control needs at least three tabs.
         TabControl1.SelectedIndex = 2
         Dim reader As System.IO.StreamReader
-        Dim line, SiteName, NorthConstr, EastConstr, Nstin, Estin, Nstain, Estain, Nstin2, _
-        Nstain2, Estin2, Estain2, EastYN, NorthYN, ElevYN, ElevConstr, ElHgt_Constr, _
-        OrthoYN, OrthoConstr, OrthoHgt_Constr, UllageYN, LatYN, UllageDepthConstr, _
-        LonYN, File_Path, Longitude, Latitude As String
-        LatYN = ""
+        Dim line, SiteName, Northing, Easting, LonAcc, LatAcc, ElHgtAcc, ElHgt, _
+        OrthoAcc, OrthoHgt, File_Path, Longitude, Latitude As String
         SiteName = ""
         Latitude = ""
-        LonYN = ""
-        EastYN = ""
-        NorthYN = ""
-        ElevYN = ""
-        OrthoYN = ""
+        LonAcc = ""
+        LatAcc = ""
+        ElHgtAcc = ""
+        OrthoAcc = ""
         Longitude = ""
-        ElevConstr = ""
-        OrthoConstr = ""
-        Nstin = ""
-        Nstin2 = ""
-        Estin = ""
-        Estin2 = ""
-        Nstain = ""
-        Nstain2 = ""
-        Estain2 = ""
-        Estain = ""
-        UllageYN = ""
-        NorthConstr = ""
-        EastConstr = ""
-        UllageDepthConstr = ""
-        OrthoHgt_Constr = ""
-        ElHgt_Constr = ""
+        ElHgt = ""
+        Northing = ""
+        Easting = ""
+        OrthoHgt = ""
         OpenFileDialog1.Filter = "Text files (*.txt)|*.txt"
         ' open file
         If OpenFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then Else Exit Sub
-        Dim EC_ColYN As String = " "
-        Dim NC_ColYN As String = " "
-        Dim UC_ColYN As String = " "
-        Dim UpC_ColYN As String = " "
 
         File_Path = OpenFileDialog1.FileName
         reader = File.OpenText(File_Path)
@@ -69,36 +49,29 @@ Partial Public Class Form1
             End If
             If Mid(line, 2, 6) = "MARK: " Then
                 SiteName = Trim(Mid(line, 13, 4))
-                ' This value is replaced if an ORTHO HGT line follows for the same station.
-                OrthoConstr = Trim(Mid(line, 59, 6))
             End If
             If Mid(line, 2, 5) = "LAT: " Then
                 Latitude = Trim(Mid(line, 17, 14))
-                NorthYN = Trim(Mid(line, 37, 5))
+                LatAcc = Trim(Mid(line, 37, 5))
             End If
             If Mid(line, 2, 7) = "W LON: " Then
                 Longitude = Trim(Mid(line, 16, 15))
-                EastYN = Trim(Mid(line, 37, 5))
+                LonAcc = Trim(Mid(line, 37, 5))
             End If
             If Mid(line, 2, 8) = "EL HGT: " Then
-                ElevConstr = Trim(Mid(line, 22, 9))
-                ElevYN = Trim(Mid(line, 37, 5))
+                ElHgt = Trim(Mid(line, 22, 9))
+                ElHgtAcc = Trim(Mid(line, 37, 5))
             End If
             If Mid(line, 2, 11) = "ORTHO HGT: " Then
-                OrthoHgt_Constr = Trim(Mid(line, 22, 9))
-                OrthoYN = Trim(Mid(line, 37, 5))
-                OrthoConstr = Trim(Mid(line, 69, 7))
+                OrthoHgt = Trim(Mid(line, 22, 9))
+                OrthoAcc = Trim(Mid(line, 37, 5))
             End If
             If Mid(line, 2, 12) = "NORTHING (Y)" Then
                 ' Not trimmed, so the column padding is kept in the list.
-                Nstin = Mid(line, 40, 12)
+                Northing = Mid(line, 40, 12)
             End If
             If Mid(line, 2, 11) = "EASTING (X)" Then
-                Estin = Mid(line, 40, 12)
-            End If
-
-            If InStr(1, line, "CONSTRAINED SITES") <> 0 And NC_ColYN = "*" Then
-                EC_ColYN = "*"
+                Easting = Mid(line, 40, 12)
             End If
             ' The next line is read before the COMBINED FACTOR test, so the row is added using
             ' fields parsed from earlier lines of the same station block.
@@ -110,15 +83,15 @@ Partial Public Class Form1
                 'display the information read
                 Dim lvItem As ListViewItem = ListView1.Items.Add(SiteName)
                 lvItem.SubItems.Add(Latitude)
-                lvItem.SubItems.Add(NorthYN)
+                lvItem.SubItems.Add(LatAcc)
                 lvItem.SubItems.Add(Longitude)
-                lvItem.SubItems.Add(EastYN)
-                lvItem.SubItems.Add(Nstin)
-                lvItem.SubItems.Add(Estin)
-                lvItem.SubItems.Add(ElevConstr)
-                lvItem.SubItems.Add(ElevYN)
-                lvItem.SubItems.Add(OrthoHgt_Constr)
-                lvItem.SubItems.Add(OrthoYN)
+                lvItem.SubItems.Add(LonAcc)
+                lvItem.SubItems.Add(Northing)
+                lvItem.SubItems.Add(Easting)
+                lvItem.SubItems.Add(ElHgt)
+                lvItem.SubItems.Add(ElHgtAcc)
+                lvItem.SubItems.Add(OrthoHgt)
+                lvItem.SubItems.Add(OrthoAcc)
             End If
 
         End While
