@@ -27,9 +27,7 @@ Partial Public Class Form1
         For Each file As FileInfo In Files
             ' Each file starts from empty fields, so a label it lacks leaves that value blank.
             Dim tb_File As String = ""
-            Dim tb_SID As String = ""
-            Dim tb_Vector_L1 As String = ""
-            Dim tb_Vector_L2 As String = ""
+            Dim tb_Antenna As String = ""
             Dim tb_Antenna_Height As String = ""
             Dim tb_cors As String = ""
             Dim tb_Epoch As String = ""
@@ -44,7 +42,7 @@ Partial Public Class Form1
             Dim tb_Fixed_Lon_W As String = ""
             Dim tb_Fixed_Lon_W_rms_m As String = ""
             Dim tb_Fixed_Ellips_Height_m As String = ""
-            Dim tb_Fixed_CurveCorrection_m As String = ""
+            Dim tb_Fixed_Ellips_Height_rms_m As String = ""
             Dim tb_Spiral_X As String = ""
             Dim tb_Spiral_X_rms_m As String = ""
             Dim tb_Spiral_Y As String = ""
@@ -58,18 +56,16 @@ Partial Public Class Form1
             Dim tb_Spiral_Ellips_Height_m As String = ""
             Dim tb_Spiral_Ellips_Height_rms_m As String = ""
             Dim tb_Spiral_OrthometricHeight_m As String = ""
-            Dim tb_Spiral_OrthometricHeight_CurveCorrection_m As String = ""
+            Dim tb_Spiral_OrthometricHeight_rms_m As String = ""
             Dim tb_Geoid_Model As String = ""
             Dim tb_SPC_Coords_Northings As String = ""
             Dim tb_SPC_Coords_Eastings As String = ""
             Dim tb_PC_PID As String = ""
-            Dim tb_Orig_OPUS_File As String = ""
             Dim tb_Site_Start As String = ""
             Dim tb_Site_End As String = ""
             Dim tb_GPS_rms As String = ""
             Dim tb_Obs_fixed As String = ""
             Dim tb_Obs_used As String = ""
-            Dim tb_Cors_rinex As String = ""
             Dim tb_Igs_rinex As String = ""
             Dim tb_pc_dist As String = ""
 
@@ -78,7 +74,6 @@ Partial Public Class Form1
             Dim objReader As New System.IO.StreamReader(FILE_NAME)
 
             Dim sLine As String = ""
-            Dim TTT As Integer = 1
 
             Do Until objReader.EndOfStream = True
                 sLine = objReader.ReadLine()
@@ -97,7 +92,7 @@ Partial Public Class Form1
                 End If
 
                 If InStr(sLine, "ANT NAME ") Then
-                    tb_SID = Mid(sLine, InStr(sLine, "ANT NAME ") + 16, 21)
+                    tb_Antenna = Mid(sLine, InStr(sLine, "ANT NAME ") + 16, 21)
                 End If
 
                 If InStr(sLine, "ARP HEIGHT ") Then
@@ -175,7 +170,7 @@ Partial Public Class Form1
                     sLine = objReader.ReadLine()
                     sLine = objReader.ReadLine()
                     tb_Fixed_Ellips_Height_m = Trim(Mid(sLine, InStr(sLine, "EL HGT ") + 16, 16))
-                    tb_Fixed_CurveCorrection_m = Trim(Mid(sLine, InStr(sLine, "EL HGT ") + 36, 8))
+                    tb_Fixed_Ellips_Height_rms_m = Trim(Mid(sLine, InStr(sLine, "EL HGT ") + 36, 8))
                 End If
 
                 ' After a block that reads ahead, sLine holds the last line that block consumed.
@@ -209,7 +204,7 @@ Partial Public Class Form1
                     tb_Spiral_Ellips_Height_rms_m = Trim(Mid(sLine, InStr(sLine, "EL HGT ") + 36, 8))
                     sLine = objReader.ReadLine()
                     tb_Spiral_OrthometricHeight_m = Trim(Mid(sLine, InStr(sLine, "ORTHO HGT ") + 16, 17))
-                    tb_Spiral_OrthometricHeight_CurveCorrection_m = Trim(Mid(sLine, InStr(sLine, "ORTHO HGT ") + 36, 8))
+                    tb_Spiral_OrthometricHeight_rms_m = Trim(Mid(sLine, InStr(sLine, "ORTHO HGT ") + 36, 8))
                 End If
                 If InStr(sLine, "GEOID MODEL") Then
                     tb_Geoid_Model = Trim(Mid(sLine, InStr(sLine, "GEOID MODEL") + 16, 20))
@@ -252,7 +247,7 @@ Partial Public Class Form1
             lvi.SubItems.Add(tb_Fixed_Lon_W)
             lvi.SubItems.Add(tb_Fixed_Lon_W_rms_m)
             lvi.SubItems.Add(tb_Fixed_Ellips_Height_m)
-            lvi.SubItems.Add(tb_Fixed_CurveCorrection_m)
+            lvi.SubItems.Add(tb_Fixed_Ellips_Height_rms_m)
             lvi.SubItems.Add(tb_Spiral_X)
             lvi.SubItems.Add(tb_Spiral_X_rms_m)
             lvi.SubItems.Add(tb_Spiral_Y)
@@ -266,11 +261,11 @@ Partial Public Class Form1
             lvi.SubItems.Add(tb_Spiral_Ellips_Height_m)
             lvi.SubItems.Add(tb_Spiral_Ellips_Height_rms_m)
             lvi.SubItems.Add(tb_Spiral_OrthometricHeight_m)
-            lvi.SubItems.Add(tb_Spiral_OrthometricHeight_CurveCorrection_m)
+            lvi.SubItems.Add(tb_Spiral_OrthometricHeight_rms_m)
             lvi.SubItems.Add(tb_Geoid_Model)
             lvi.SubItems.Add(tb_SPC_Coords_Northings)
             lvi.SubItems.Add(tb_SPC_Coords_Eastings)
-            lvi.SubItems.Add(tb_SID)
+            lvi.SubItems.Add(tb_Antenna)
             lvi.SubItems.Add(tb_Antenna_Height)
             lvi.SubItems.Add(tb_Site_Start)
             lvi.SubItems.Add(tb_Site_End)
