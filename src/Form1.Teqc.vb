@@ -48,7 +48,7 @@ Partial Public Class Form1
 
         ' With no dot in the name, LastIndexOf gives -1 and the whole path is compared. UCase
         ' makes .dat and .DAT match.
-        If UCase(UCase(lblFileName.Text.Substring(lblFileName.Text.LastIndexOf(".") + 1))) = "DAT" Then
+        If UCase(lblFileName.Text.Substring(lblFileName.Text.LastIndexOf(".") + 1)) = "DAT" Then
             cmdString &= " +O.c ""File converted from .dat with WinTEQC"""
         End If
 
@@ -279,13 +279,13 @@ Partial Public Class Form1
                         uAgency = 2
                         uObserver = 2
                     End If
-                    txtStart.Text = getStartTime() 'step1
+                    txtStart.Text = getStartTime()
                     ' The positions assume the text starts with yyyyMMddHHmmss. For example,
                     ' "20150312083000" shows as "03/12/2015 08:30:00". Shorter text throws.
                     lblTBstart.Text = txtStart.Text.Substring(4, 2) & "/" & txtStart.Text.Substring(6, 2) & "/" & txtStart.Text.Substring(0, 4) & " " & _
                         txtStart.Text.Substring(8, 2) & ":" & txtStart.Text.Substring(10, 2) & ":" & txtStart.Text.Substring(12, 2)
                     lblstartTime.Text = txtStart.Text
-                    txtStop.Text = getEndTime() 'step2
+                    txtStop.Text = getEndTime()
                     lblTBstop.Text = txtStop.Text.Substring(4, 2) & "/" & txtStop.Text.Substring(6, 2) & "/" & txtStop.Text.Substring(0, 4) & " " & _
                     txtStop.Text.Substring(8, 2) & ":" & txtStop.Text.Substring(10, 2) & ":" & txtStop.Text.Substring(12, 2)
                     lblStopTime.Text = txtStop.Text
@@ -431,7 +431,7 @@ Partial Public Class Form1
 
                 ' Only the stop time comes from this file. The start stays from the first
                 ' file, so the window covers both.
-                txtStop.Text = getEndTime() 'step2
+                txtStop.Text = getEndTime()
                 lblTBstop.Text = txtStop.Text.Substring(4, 2) & "/" & txtStop.Text.Substring(6, 2) & "/" & txtStop.Text.Substring(0, 4) & " " & _
                 txtStop.Text.Substring(8, 2) & ":" & txtStop.Text.Substring(10, 2) & ":" & txtStop.Text.Substring(12, 2)
                 lblStopTime.Text = txtStop.Text
@@ -580,11 +580,9 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub runpkr00(ByVal filein As String, ByVal inputNum As Integer)
         Dim cmd As String
-        Dim convertType As String = ""
         cmd = Application.StartupPath & "\runpkr00.exe "
         cmd = cmd & "-g -d """ & filein & """"
         Shell(cmd, vbMinimizedFocus, True)
-        filein = txtInput.Text.Substring(0, txtInput.Text.LastIndexOf(".") + 1) & "tgd"
     End Sub
 
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
