@@ -527,9 +527,9 @@ Partial Public Class Form1
         ' parses with the current culture, so that string must read month-first there.
         d1 = CDate(tempString.Substring(4, 2) + "/" + tempString.Substring(6, 2) + "/" + tempString.Substring(0, 4) + " " + tempString.Substring(8, 2) + ":" + tempString.Substring(10, 2) + ":" + tempString.Substring(12, 2))
         ' The track bar counts seconds from the start time and is snapped to a multiple of 15
-        ' seconds, because 0.0666… is 1/15. For example, a value of 37 gives 37/15 = 2.47, which
+        ' seconds. For example, a value of 37 gives 37/15 = 2.47, which
         ' rounds to 2, so 30 seconds are added.
-        d1 = d1.Add(TimeSpan.FromSeconds(Math.Round(tbStart.Value * 0.06666666666666667) / 0.06666666666666667))
+        d1 = d1.Add(TimeSpan.FromSeconds(Math.Round(tbStart.Value * (1 / 15)) / (1 / 15)))
         myTime = d1.ToString("MM/dd/yyyy HH:mm:ss")
 
         lblTBstart.Text = myTime
@@ -549,7 +549,7 @@ Partial Public Class Form1
 
         ' The stop bar counts seconds back from the stop time and uses the same 15-second snap, so
         ' a value of 37 subtracts 30 seconds.
-        d1 = d1.Subtract(TimeSpan.FromSeconds(Math.Round(tbStop.Value * 0.06666666666666667) / 0.06666666666666667))
+        d1 = d1.Subtract(TimeSpan.FromSeconds(Math.Round(tbStop.Value * (1 / 15)) / (1 / 15)))
 
         myTime = d1.ToString("MM/dd/yyyy HH:mm:ss")
 
@@ -559,7 +559,7 @@ Partial Public Class Form1
 
     Private Function rndoff(ByVal mSec As Integer) As String
 
-        rndoff = Math.Round(mSec * 0.06666666666666667, 0) / 0.06666666666666667
+        rndoff = Math.Round(mSec * (1 / 15), 0) / (1 / 15)
 
         If rndoff.Length = 1 Then rndoff = rndoff + "0"
 
